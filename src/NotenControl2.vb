@@ -1,0 +1,712 @@
+Imports Toub.Sound.Midi
+
+Public Class NotenControl2
+    'Allg. Control-Variablen:
+    Private Takt As String
+    Private Schlüssel As Integer
+    Private Editierbar_i As Boolean
+    Private Tonart_i, Tongeschlecht_i As Integer
+
+    Private Viertakte As Boolean = True
+    Private Notenlinienabstand As Integer = 5
+
+    Private Taktgröße As Integer = 100
+    Private _backBuffer As Bitmap
+
+    Private TaktX(4) As Rectangle
+    Private Selektierung, Snipp_In As New Point
+
+    'Vorauswahl für neue Note einfügen:
+    Private Sel_Punktierung As Boolean = False
+    Private Sel_Note As Integer = 0
+    Private Sel_Okt As Integer = 0, Sel_Ton As Integer = 0, Sel_Sys As Integer = 0
+
+    'Vorzeichen Variablen:
+    Private VZ_Gesamt(7) As Byte
+    Private VZ_takt(4, 7) As Byte
+    Private VZ As Integer = 0
+
+    Private Mausposition As New Point
+
+    Public Property Hintergrundfarbe As Color
+        Get
+            Return Me.BackColor
+        End Get
+        Set(value As Color)
+            Me.BackColor = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Only FixedSingle reads as True, so a Fixed3D border reports False.
+    ''' </summary>
+    Public Property Rahmen As Boolean
+        Get
+            If BorderStyle = BorderStyle.FixedSingle Then Return True Else Return False
+        End Get
+        Set(value As Boolean)
+            If value = True Then
+                BorderStyle = BorderStyle.FixedSingle
+            Else
+                BorderStyle = BorderStyle.None
+            End If
+        End Set
+    End Property
+
+    Private Style As New Style_Info
+    ''' <summary>
+    ''' TaktNoten holds the learner's input and the mel_ arrays hold the loaded melody. TPos counts
+    ''' the notes of each bar, which occupy indices 1 to TPos.
+    ''' </summary>
+    Private TaktNoten(4, 100) As Noten_Info
+    Public mel_TaktNoten_E(4, 100) As Noten_Info
+    Private Zeichensatz As New Zeichensatz_info
+
+    Private TPos(4) As Integer
+    Public mel_TPos_E(4) As Integer
+
+    ''' <summary>
+    ''' Dauer uses the codes of Get_Schläge_Note, Tonhöhe 1 to 7 for c to h, and Vorzeichen 0, 1 or
+    ''' 2 for none, sharp or flat.
+    ''' </summary>
+    Public Structure Noten_Info
+        Dim Oktave As Integer
+        Dim Tonhöhe As Integer
+        Dim Vorzeichen As Integer
+        Dim Dauer As Integer
+        Dim Bereich As Rectangle
+        Dim Farbe As Brush
+        Dim Unsichtbar As Boolean
+        Dim Haltebogen As Boolean
+        Dim Triole As Boolean 'ist sie Teil einer Triole?
+    End Structure
+
+    Public Structure Style_Info
+        Dim Notenlinienzwischenraum As Integer
+        Dim Taktgröße As Integer
+        Dim Abstand_Links As Integer
+        Dim Abstand_Oben As Integer
+        Dim Notenfarbe As Brush
+        Dim Linienfarbe As Color
+        Dim Liniendicke As Integer
+        Dim Systemzwischenraum As Integer
+        Dim Vorzeichenplatz As Integer
+        Dim Ausgewählt_Color As Brush
+    End Structure
+
+    Public Structure Zeichensatz_info
+        Dim Violinschlüssel, Bassschlüssel, Tenorschlüssel As Char
+
+        Dim Ganze As Char
+        Dim Halbe_o, Viertel_o, Achtel_o, Sechzehntel_o, Zweiunddreißigstel_o As Char
+        Dim Halbe_u, Viertel_u, Achtel_u, Sechzehntel_u, Zweiunddreißigstel_u As Char
+
+        Dim Punkt As Char
+        Dim Kreuz As Char
+        Dim b As Char
+        Dim Auflösungszeichen As Char
+
+        Dim zwei_o, zwei_u, drei_o, vier_o, vier_u, sechs_o, acht_u As Char
+    End Structure
+
+    Public Sub New()
+        InitializeComponent()
+        AddHandler Me.MouseDown, AddressOf NotenControl_MouseDown
+        AddHandler Me.MouseMove, AddressOf NotenControl_MouseMove
+    End Sub
+
+    ''' <summary>
+    ''' Takt_Nr must lie in 0 to 4 and NotenNr in 0 to 100, the bounds of TaktNoten.
+    ''' </summary>
+    Public Sub Set_Color(Takt_Nr As Integer, NotenNr As Integer, Farbe As Brush)
+        TaktNoten(Takt_Nr, NotenNr).Farbe = Farbe
+    End Sub
+
+
+    ''' <summary>
+    ''' Tongeschlecht_i 0 means major and every other value minor. Tonart_i is the number of sharps
+    ''' (positive) or flats (negative), and values outside -7 to 7 give an empty string.
+    ''' </summary>
+    Public Function Get_Tonart() As String
+        Dim Tonart_S As String = ""
+
+        If Tongeschlecht_i = 0 Then
+            If Tonart_i = -7 Then Tonart_S = "Ces-Dur"
+            If Tonart_i = -6 Then Tonart_S = "Ges-Dur"
+            If Tonart_i = -5 Then Tonart_S = "Des-Dur"
+            If Tonart_i = -4 Then Tonart_S = "As-Dur"
+            If Tonart_i = -3 Then Tonart_S = "Es-Dur"
+            If Tonart_i = -2 Then Tonart_S = "B-Dur"
+            If Tonart_i = -1 Then Tonart_S = "F-Dur"
+            If Tonart_i = 0 Then Tonart_S = "C-Dur"
+            If Tonart_i = 1 Then Tonart_S = "G-Dur"
+            If Tonart_i = 2 Then Tonart_S = "D-Dur"
+            If Tonart_i = 3 Then Tonart_S = "A-Dur"
+            If Tonart_i = 4 Then Tonart_S = "E-Dur"
+            If Tonart_i = 5 Then Tonart_S = "H-Dur"
+            If Tonart_i = 6 Then Tonart_S = "Fis-Dur"
+            If Tonart_i = 7 Then Tonart_S = "Cis-Dur"
+        Else
+            If Tonart_i = -7 Then Tonart_S = "as-Moll"
+            If Tonart_i = -6 Then Tonart_S = "es-Moll"
+            If Tonart_i = -5 Then Tonart_S = "b-Moll"
+            If Tonart_i = -4 Then Tonart_S = "f-Moll"
+            If Tonart_i = -3 Then Tonart_S = "C-Moll"
+            If Tonart_i = -2 Then Tonart_S = "g-Moll"
+            If Tonart_i = -1 Then Tonart_S = "d-Moll"
+            If Tonart_i = 0 Then Tonart_S = "a-Moll"
+            If Tonart_i = 1 Then Tonart_S = "e-Moll"
+            If Tonart_i = 2 Then Tonart_S = "h-Moll"
+            If Tonart_i = 3 Then Tonart_S = "fis-Moll"
+            If Tonart_i = 4 Then Tonart_S = "cis-Moll"
+            If Tonart_i = 5 Then Tonart_S = "gis-Moll"
+            If Tonart_i = 6 Then Tonart_S = "dis-Moll"
+            If Tonart_i = 7 Then Tonart_S = "ais-Moll"
+        End If
+
+        Return Tonart_S
+    End Function
+    ''' <summary>
+    ''' File layout: the key number, then 0 for major or any other value for minor, then the time
+    ''' signature text, then one note per line as Oktave,Tonnummer,Vorzeichen,Dauer,bar. Each note
+    ''' line needs at least five fields, and non-numeric fields read as 0 through Val.
+    ''' </summary>
+    Public Sub Load_Melodiediktat(Dateiname As String)
+        Dim StrFile As IO.StreamReader = IO.File.OpenText(Dateiname) 'Datei wird geöffnet
+        Dim strLine As String
+        Dim strParts() As String
+
+        Dim Oktav, Ton_Nr, Vorzeichen, Note, Stelle, TaktNr As Integer
+        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+        Set_Tonart(Val(strLine))
+        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+        Tongeschlecht_i = Val(strLine)
+        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+        Takt = strLine
+
+        ' The body runs before EndOfStream is checked, so at least one note line must follow the
+        ' three header lines.
+        Do
+            strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+            strParts = strLine.Split(",")
+            Oktav = Val(strParts(0))
+            Ton_Nr = Val(strParts(1))
+            Vorzeichen = Val(strParts(2))
+            Note = Val(strParts(3))
+            Stelle = Val(strParts(4))
+
+            ' The fifth field selects the bar (0 to 4). The counter is raised before writing, so
+            ' the first note of a bar lands at index 1, and up to 100 notes fit per bar. Nothing
+            ' here clears mel_TPos_E, so a further file adds its notes after those already loaded.
+            mel_TPos_E(Stelle) += 1
+            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Dauer = Note
+            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Farbe = Brushes.DarkBlue
+            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Oktave = Oktav
+            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Tonhöhe = Ton_Nr
+            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Vorzeichen = Vorzeichen
+
+        Loop Until StrFile.EndOfStream = True
+
+        StrFile.Close()
+    End Sub
+    Private Sub Delete_Note()
+        Dim Loop1 As Integer
+
+        ' Selektierung is compared with the default Point, so a selection at bar 0, note 0 counts
+        ' as none. The bars in use are 1 to 4.
+        If Selektierung = Nothing Then MsgBox("Bitte vorher die Note auswählen, die gelöscht werden soll.", vbOKOnly + vbCritical, "Noteneingabe") : Exit Sub
+        ' Later notes move one slot left over the deleted one. Deleting the last note only lowers
+        ' the count, and the old entry stays in the array beyond TPos.
+        If TPos(Selektierung.X) > Selektierung.Y Then
+            For Loop1 = Selektierung.Y To TPos(Selektierung.X) - 1
+                TaktNoten(Selektierung.X, Loop1) = TaktNoten(Selektierung.X, Loop1 + 1)
+            Next Loop1
+            TPos(Selektierung.X) = TPos(Selektierung.X) - 1
+        Else
+            TPos(Selektierung.X) = TPos(Selektierung.X) - 1
+        End If
+
+        Selektierung = Nothing
+
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' VZ_Gesamt is indexed by Tonnummer (1 = c to 7 = h) and holds 0 for none, 1 for sharp and 2
+    ''' for flat, the same codes as Vorzeichen. The branches below only set entries, so clearing
+    ''' them first keeps the previous key's accidentals from remaining. Values outside -7 to 7 leave
+    ''' every entry at 0.
+    ''' </summary>
+    Private Sub Set_Tonart(ByVal Tonart As Integer)
+        Dim Loop1 As Integer
+
+        'Variablen Aktualisieren:
+        Tonart_i = Tonart
+
+        'Alle Vorzeichen auf auflösen setzen
+        For Loop1 = 1 To 7
+            VZ_Gesamt(Loop1) = 0
+        Next Loop1
+
+        'wenn Tonart bestimmte Vorzeichen benötigt, werden die auch sichtbar:
+        If Tonart = -7 Then
+            VZ_Gesamt(1) = 2
+            VZ_Gesamt(2) = 2
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(4) = 2
+            VZ_Gesamt(5) = 2
+            VZ_Gesamt(6) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 7 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(2) = 1
+            VZ_Gesamt(3) = 1
+            VZ_Gesamt(4) = 1
+            VZ_Gesamt(5) = 1
+            VZ_Gesamt(6) = 1
+            VZ_Gesamt(7) = 1
+        ElseIf Tonart = -6 Then
+            VZ_Gesamt(1) = 2
+            VZ_Gesamt(2) = 2
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(5) = 2
+            VZ_Gesamt(6) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 6 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(2) = 1
+            VZ_Gesamt(3) = 1
+            VZ_Gesamt(4) = 1
+            VZ_Gesamt(5) = 1
+            VZ_Gesamt(6) = 1
+        ElseIf Tonart = -5 Then
+            VZ_Gesamt(2) = 2
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(5) = 2
+            VZ_Gesamt(6) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 5 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(2) = 1
+            VZ_Gesamt(4) = 1
+            VZ_Gesamt(5) = 1
+            VZ_Gesamt(6) = 1
+        ElseIf Tonart = -4 Then
+            VZ_Gesamt(2) = 2
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(6) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 4 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(2) = 1
+            VZ_Gesamt(4) = 1
+            VZ_Gesamt(5) = 1
+        ElseIf Tonart = -3 Then
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(6) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 3 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(4) = 1
+            VZ_Gesamt(5) = 1
+        ElseIf Tonart = -2 Then
+            VZ_Gesamt(3) = 2
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 2 Then
+            VZ_Gesamt(1) = 1
+            VZ_Gesamt(4) = 1
+        ElseIf Tonart = -1 Then
+            VZ_Gesamt(7) = 2
+        ElseIf Tonart = 1 Then
+            VZ_Gesamt(4) = 1
+        End If
+
+    End Sub
+    Public Function Get_Anfangston() As String
+        Dim Anfangston As String
+
+        ' The load stores the first note of bar 1 at index 1. Before any load the entry holds
+        ' zeros and no note letter results.
+        Anfangston = Get_Ton_Name(mel_TaktNoten_E(1, 1).Tonhöhe, mel_TaktNoten_E(1, 1).Oktave, mel_TaktNoten_E(1, 1).Vorzeichen)
+
+        Return Anfangston
+    End Function
+    ''' <summary>
+    ''' Load runs when the control is first shown, so a Load_Melodiediktat call made earlier has its
+    ''' Takt replaced by "44".
+    ''' </summary>
+    Private Sub NotenControl_Load(sender As Object, e As EventArgs) Handles Me.Load
+        'Standartwerte laden:
+        Takt = "44"
+        Schlüssel = 0
+        Viertakte = True
+
+        'Zeichensatz erstellen:
+        Zeichensatz.Ganze = "¬"
+        Zeichensatz.Halbe_o = "°"
+        ' Chr for codes above 127 goes through the system ANSI code page, so these glyphs depend
+        ' on that setting. The characters must match what the Bach font draws and what the toolbar
+        ' button texts use.
+        Zeichensatz.Halbe_u = CChar(Chr(129))
+        Zeichensatz.Viertel_o = "±"
+        Zeichensatz.Achtel_o = "Ä"
+        Zeichensatz.Achtel_u = CChar(Chr(131))
+        Zeichensatz.Sechzehntel_o = "Å"
+        Zeichensatz.Sechzehntel_u = CChar(Chr(132))
+        Zeichensatz.Zweiunddreißigstel_o = "Æ"
+        Zeichensatz.Zweiunddreißigstel_u = CChar(Chr(133))
+
+        Zeichensatz.Punkt = "."
+        Zeichensatz.Violinschlüssel = "¥"
+        Zeichensatz.Bassschlüssel = "¨"
+        Zeichensatz.Tenorschlüssel = "ª"
+
+        Zeichensatz.zwei_o = CChar(Chr(178))
+        Zeichensatz.zwei_u = CChar(Chr(189))
+        Zeichensatz.vier_o = CChar(Chr(166))
+        Zeichensatz.vier_u = CChar(Chr(188))
+        Zeichensatz.drei_o = CChar(Chr(179))
+        Zeichensatz.sechs_o = CChar(Chr(254))
+        Zeichensatz.acht_u = CChar(Chr(190))
+
+        Zeichensatz.Kreuz = "#"
+        Zeichensatz.b = "@"
+        Zeichensatz.Auflösungszeichen = "$"
+
+
+        SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.DoubleBuffer Or ControlStyles.UserPaint, True)
+        ToolStrip1.Cursor = Cursors.Arrow
+
+        'Style laden:
+        Style.Abstand_Links = 5
+        Style.Abstand_Oben = 100
+        Style.Liniendicke = 1
+        Style.Linienfarbe = Color.FromArgb(80, 80, 80)
+        Style.Notenfarbe = Brushes.Black
+        Style.Notenlinienzwischenraum = 10
+        Style.Taktgröße = 330
+        Style.Systemzwischenraum = 100
+        Style.Vorzeichenplatz = 120
+
+        Style.Ausgewählt_Color = Brushes.Blue
+
+        btn_triole.Text = Chr(158)
+    End Sub
+    ''' <summary>
+    ''' Skipping the background erase leaves all drawing to the paint code. Together with the double
+    ''' buffering this avoids flicker, but any area that is not painted keeps its old pixels.
+    ''' </summary>
+    Protected Overrides Sub OnPaintBackground(pevent As PaintEventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' Tonnummer 1 to 7 maps to 6 down to 0, and each octave shifts the result by 7, so a higher
+    ''' pitch gives a smaller number. For example, Tonnummer 5 in Oktave 1 gives 2 - 7 = -5.
+    ''' </summary>
+    Private Function Get_ZwischenRaum_Nr(Oktave As Integer, Tonnummer As Integer) As Integer
+        Dim nr As Integer = 0
+
+        If Tonnummer = 1 Then nr = 6
+        If Tonnummer = 2 Then nr = 5
+        If Tonnummer = 3 Then nr = 4
+        If Tonnummer = 4 Then nr = 3
+        If Tonnummer = 5 Then nr = 2
+        If Tonnummer = 6 Then nr = 1
+        If Tonnummer = 7 Then nr = 0
+
+        nr = nr - Oktave * 7
+
+        Return nr
+    End Function
+    ''' <summary>
+    ''' Lengths are counted in sixteenths. A dotted code is the plain code plus one, so 5 (dotted
+    ''' quarter) gives 4 + 2 = 6. Codes not listed here give 0 beats.
+    ''' </summary>
+    Private Function Get_Schläge_Note(Notendauer As Integer) As Integer
+        Dim Schläge As Integer = 0
+
+        If Notendauer = 1 Then Schläge = 16
+        If Notendauer = 2 Then Schläge = 8
+        If Notendauer = 3 Then Schläge = 12
+        If Notendauer = 4 Then Schläge = 4
+        If Notendauer = 5 Then Schläge = 6
+        If Notendauer = 8 Then Schläge = 2
+        If Notendauer = 9 Then Schläge = 3
+        If Notendauer = 16 Then Schläge = 1
+
+        Return Schläge
+    End Function
+    ''' <summary>
+    ''' Unknown symbol keys give an offset of 0.
+    ''' </summary>
+    Private Function Get_Symbol_Pos(Symboltyp As String) As Integer
+        Dim ret As Integer = 0
+        If Symboltyp = "vs" Then ret = -19
+        If Symboltyp = "bs" Then ret = -10
+        If Symboltyp = "#" Then ret = -21
+        If Symboltyp = "az" Then ret = -21
+        If Symboltyp = "b" Then ret = -25
+        If Symboltyp = "ho" Then ret = -33
+        If Symboltyp = "hu" Then ret = -13
+        If Symboltyp = "kh" Then ret = -33
+
+        Return ret
+    End Function
+    Private Function Get_Noten_Pos(Linie_Ab_Mitte As Integer) As Integer
+        Dim ret As Integer = Style.Notenlinienzwischenraum * 2
+        ' The slash is floating division and the sum is rounded back to Integer. With a spacing of
+        ' 10, each step is 5 pixels, so step 2 lands at 20 + 10 = 30.
+        ret = ret + (Linie_Ab_Mitte * (Style.Notenlinienzwischenraum / 2))
+
+        Return ret
+    End Function
+
+    Public Sub Add_Note(ByVal TaktNr As Integer, ByVal Stelle As Integer, ByVal Tonnummer As Integer, ByVal OktavNr As Integer, Vorzeichen As Integer)
+        Dim Loop1 As Integer
+
+        ' A position past the end appends at TPos + 1 rather than at Stelle, so no gaps arise. The
+        ' length comes from Sel_Note, the current toolbar choice, not from a parameter.
+        If Stelle > TPos(TaktNr) Then
+            TPos(TaktNr) += 1
+            TaktNoten(TaktNr, TPos(TaktNr)).Dauer = Sel_Note
+            TaktNoten(TaktNr, TPos(TaktNr)).Farbe = Brushes.Black
+            TaktNoten(TaktNr, TPos(TaktNr)).Unsichtbar = False
+            TaktNoten(TaktNr, TPos(TaktNr)).Oktave = OktavNr
+            TaktNoten(TaktNr, TPos(TaktNr)).Tonhöhe = Tonnummer
+            TaktNoten(TaktNr, TPos(TaktNr)).Vorzeichen = Vorzeichen
+        Else
+            TPos(TaktNr) += 1
+            ' Copying runs from the end downward so each note is moved before its slot is
+            ' overwritten.
+            For Loop1 = TPos(TaktNr) To Stelle + 1 Step -1
+                TaktNoten(TaktNr, Loop1) = TaktNoten(TaktNr, Loop1 - 1)
+            Next Loop1
+
+            TaktNoten(TaktNr, Stelle).Dauer = Sel_Note
+            TaktNoten(TaktNr, Stelle).Farbe = Brushes.Black
+            TaktNoten(TaktNr, Stelle).Unsichtbar = False
+            TaktNoten(TaktNr, Stelle).Oktave = OktavNr
+            TaktNoten(TaktNr, Stelle).Tonhöhe = Tonnummer
+            TaktNoten(TaktNr, Stelle).Vorzeichen = Vorzeichen
+        End If
+
+        Me.Refresh()
+    End Sub
+
+
+    Private Sub NotenControl_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
+
+    End Sub
+    ''' <summary>
+    ''' Example: Tonnummer 6, Vorzeichen 2, Oktave 0 gives "as'", and h with a flat becomes "b".
+    ''' Oktave values other than 0 and 1 add no mark.
+    ''' </summary>
+    Private Function Get_Ton_Name(Tonnummer As Integer, Oktave As Integer, Vorzeichen As Integer) As String
+        Dim Tonname As String = ""
+
+        If Tonnummer = 1 Then Tonname = "c"
+        If Tonnummer = 2 Then Tonname = "d"
+        If Tonnummer = 3 Then Tonname = "e"
+        If Tonnummer = 4 Then Tonname = "f"
+        If Tonnummer = 5 Then Tonname = "g"
+        If Tonnummer = 6 Then Tonname = "a"
+        If Tonnummer = 7 Then Tonname = "h"
+
+        If Vorzeichen = 1 Then Tonname = Tonname + "is"
+        If Vorzeichen = 2 And Tonnummer = 7 Then
+            Tonname = "b"
+        ElseIf Vorzeichen = 2 And (Tonnummer = 3 Or Tonnummer = 6) Then
+            Tonname = Tonname + "s"
+        ElseIf Vorzeichen = 2 And Tonnummer <> 7 Then
+            Tonname = Tonname + "es"
+        End If
+
+        If Not (Oktave = -1) Then
+            If Oktave = 0 Then
+                Tonname = Tonname + "'"
+            ElseIf Oktave = 1 Then
+                Tonname = Tonname + "''"
+            End If
+        End If
+
+        Return Tonname
+    End Function
+
+
+    Private Sub btn_ganze_Click(sender As Object, e As EventArgs) Handles btn_ganze.Click
+        Sel_Note = 1
+        btn_ganze.Checked = True
+        btn_halbe.Checked = False
+        btn_viertel.Checked = False
+        btn_achtel.Checked = False
+        btn_sechzehntel.Checked = False
+    End Sub
+
+    Private Sub btn_halbe_Click(sender As Object, e As EventArgs) Handles btn_halbe.Click
+        Sel_Note = 2
+        If Sel_Punktierung = True Then Sel_Note = 3
+
+        btn_ganze.Checked = False
+        btn_halbe.Checked = True
+        btn_viertel.Checked = False
+        btn_achtel.Checked = False
+        btn_sechzehntel.Checked = False
+    End Sub
+
+    Private Sub btn_viertel_Click(sender As Object, e As EventArgs) Handles btn_viertel.Click
+        Sel_Note = 4
+        If Sel_Punktierung = True Then Sel_Note = 5
+
+        btn_ganze.Checked = False
+        btn_halbe.Checked = False
+        btn_viertel.Checked = True
+        btn_achtel.Checked = False
+        btn_sechzehntel.Checked = False
+    End Sub
+
+    Private Sub btn_achtel_Click(sender As Object, e As EventArgs) Handles btn_achtel.Click
+        Sel_Note = 8
+        If Sel_Punktierung = True Then Sel_Note = 9
+
+        btn_ganze.Checked = False
+        btn_halbe.Checked = False
+        btn_viertel.Checked = False
+        btn_achtel.Checked = True
+        btn_sechzehntel.Checked = False
+    End Sub
+
+    Private Sub btn_sechzehntel_Click(sender As Object, e As EventArgs) Handles btn_sechzehntel.Click
+        Sel_Note = 16
+
+        btn_ganze.Checked = False
+        btn_halbe.Checked = False
+        btn_viertel.Checked = False
+        btn_achtel.Checked = False
+        btn_sechzehntel.Checked = True
+    End Sub
+
+
+    Private Sub btn_punktierung_Click(sender As Object, e As EventArgs) Handles btn_punktierung.Click
+        If Sel_Punktierung = True Then
+            If Sel_Note = 3 Or Sel_Note = 5 Or Sel_Note = 9 Then Sel_Note -= 1
+            btn_punktierung.Checked = False
+            Sel_Punktierung = False
+        Else
+            btn_punktierung.Checked = True
+            Sel_Punktierung = True
+
+            ' Only half, quarter and eighth have a dotted code. Whole and sixteenth keep their
+            ' code even while the dot button stays checked.
+            If Sel_Note = 2 Or Sel_Note = 4 Or Sel_Note = 8 Then Sel_Note += 1
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' VZ uses the Vorzeichen codes: 0 none, 1 sharp, 2 flat. The flat and sharp buttons exclude
+    ''' each other.
+    ''' </summary>
+    Private Sub btn_b_Click(sender As Object, e As EventArgs) Handles btn_b.Click
+        btn_b.Checked = Not btn_b.Checked
+        btn_kreuz.Checked = False
+        If btn_b.Checked = True Then
+            VZ = 2
+        Else
+            VZ = 0
+        End If
+    End Sub
+
+    Private Sub btn_kreuz_Click(sender As Object, e As EventArgs) Handles btn_kreuz.Click
+        btn_b.Checked = False
+        btn_kreuz.Checked = Not btn_kreuz.Checked
+        If btn_kreuz.Checked = True Then
+            VZ = 1
+        Else
+            VZ = 0
+        End If
+    End Sub
+
+    Private Sub ToolStripButton10_Click(sender As Object, e As EventArgs) Handles ToolStripButton10.Click
+        Delete_Note()
+        btn_ganze.Checked = False
+        btn_halbe.Checked = False
+        btn_viertel.Checked = False
+        btn_achtel.Checked = False
+        btn_sechzehntel.Checked = False
+    End Sub
+
+    Private Sub ToolStripButton11_Click(sender As Object, e As EventArgs) Handles ToolStripButton11.Click
+        If MsgBox("Wollen Sie wirklich alle Noten löschen?", vbYesNo + vbQuestion, "Noteneingabe") = MsgBoxResult.Yes Then
+            ' Only the counts are reset. Stored notes stay in the array and are overwritten by
+            ' later input.
+            TPos(1) = 0
+            TPos(2) = 0
+            TPos(3) = 0
+            TPos(4) = 0
+
+            Me.Refresh()
+        End If
+    End Sub
+
+    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
+        If Selektierung = Nothing Then MsgBox("Bitte vorher die Note auswählen, bei der ein Haltebogen erstellt werden soll..", vbOKOnly + vbCritical, "Noteneingabe") : Exit Sub
+
+        ' This toggles, so pressing again on the same note removes the tie.
+        TaktNoten(Selektierung.X, Selektierung.Y).Haltebogen = Not TaktNoten(Selektierung.X, Selektierung.Y).Haltebogen
+
+        Me.Refresh()
+    End Sub
+
+    Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
+        mel_Starten()
+    End Sub
+
+    Private Sub btn_triole_Click(sender As Object, e As EventArgs) Handles btn_triole.Click
+        If Selektierung = Nothing Then MsgBox("Bitte vorher die Note auswählen, bei der die Triole beginnen soll.", vbOKOnly + vbCritical, "Noteneingabe") : Exit Sub
+
+        TaktNoten(Selektierung.X, Selektierung.Y).Triole = Not TaktNoten(Selektierung.X, Selektierung.Y).Triole     'Umkehren, d.h. aus false wird true und umgekehrt
+        Me.Refresh()
+    End Sub
+
+    Private Sub btn_drucken_Click(sender As Object, e As EventArgs) Handles btn_drucken.Click
+        If Drucker_Installiert() = False Then MsgBox("Auf diesem Computer ist kein Drucker installiert. Diese Funktion kann nur verwendet werden, wenn an Ihrem Computer ein Drucker angeschlossen und installiert ist.", vbOKOnly + vbInformation) : Exit Sub
+
+        ' Margins are in hundredths of an inch, so 50 is half an inch on every side.
+        PrintDocument1.DefaultPageSettings.Margins.Top = 50
+        PrintDocument1.DefaultPageSettings.Margins.Right = 50
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = 50
+        PrintDocument1.DefaultPageSettings.Margins.Left = 50
+        PrintDocument1.DocumentName = "SyleLin - Melodiediktat"
+
+        ' Printing starts only when the dialog returns OK.
+        If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then PrintDocument1.Print()
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim PerkussionsFont As New Font("Arial", 6)     'Bollnotenfont
+        Dim SolidBrush As Brush = Brushes.Black         'Standartnotenfarbe
+
+        Dim StrForm As New StringFormat
+        Dim grf As System.Drawing.Graphics = e.Graphics
+        Dim Ueberschrift_font As New Font("Arial", 16, FontStyle.Bold)
+        Dim Unterschrift_font As New Font("Arial", 12, FontStyle.Italic)
+
+        'Überschrift drucken:
+        grf.DrawString("Melodiediktat (einstimmig)", Ueberschrift_font, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top)
+
+        'Infos zum Melodiediktat drucken:
+        grf.DrawString("Tonart: " & Get_Tonart() & " / Erster Ton: " & Get_Anfangston(), Unterschrift_font, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top + 30)
+
+        'Noten drucken:
+        Dim ph As Single = CType(e.MarginBounds.Width / _backBuffer.Width, Single)
+        ' Width and height share the factor ph so the staff keeps its aspect ratio. For example, a
+        ' 794 x 347 image on a 700-wide margin prints about 306 high. _backBuffer must already
+        ' hold the rendered staff, since the page copies it instead of drawing.
+        grf.DrawImage(_backBuffer, e.MarginBounds.Left, e.MarginBounds.Top + 100, e.MarginBounds.Width, _backBuffer.Height * ph)
+
+        'Infos links am Seitenrand drucken
+        StrForm.FormatFlags = StringFormatFlags.DirectionVertical   'Text wird vertikal ausgerichtet
+        grf.DrawString(Get_Print_SideText()(0) & "Melodiediktat", PerkussionsFont, SolidBrush, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, StrForm)
+        grf.DrawString(Get_Print_SideText()(1), PerkussionsFont, SolidBrush, e.PageSettings.PrintableArea.Left, e.MarginBounds.Height - 300, StrForm)
+    End Sub
+End Class
