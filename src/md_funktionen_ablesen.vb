@@ -15,6 +15,22 @@ Module md_funktionen_ablesen
     Private Schwierigkeit As Integer
     Private Anordnung As Integer
 
+    ' The settings form sets frm_main.var_Fkt_Ablesen with these; the module reads the numbers.
+    Public Enum eigenschaft_tongeschlecht
+        Dur = 0
+        Moll = 1
+        Dur_Moll = 2
+    End Enum
+    Public Enum eigenschaft_erschwernis
+        Funktion_1 = 0
+        Funktion_2 = 1
+        funktion_3 = 2
+    End Enum
+    Public Enum eigenschaft_anordnung
+        Funktionsbezeichnung = 0
+        Funktionsbezeichnung_Basston = 1
+    End Enum
+
     Structure Aufgaben_Info
         Dim Funktion As ctl_tonsatz.Funktionseigenschaft
         Dim Ton() As Ton_Info
