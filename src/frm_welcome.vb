@@ -102,7 +102,7 @@ Public Class frm_welcome
         If tFiles.Length = 0 Then Exit Sub
         Dim g As Integer = 0
         For g = 0 To tFiles.Length - 1
-            tFiles(g) = Mid(tFiles(g), InStrRev(tFiles(g), "\") + 1, Len(tFiles(g)) - InStrRev(tFiles(g), "\"))
+            tFiles(g) = Path.GetFileName(tFiles(g).Replace("\", Path.DirectorySeparatorChar))
             ' Lists only .xml files whose names contain none of "_exc", "_res" or "common", so the
             ' shared settings file is never offered.
             If InStr(tFiles(g), "_exc") = 0 And InStr(tFiles(g), "_res") = 0 And Mid(LCase(tFiles(g)), (Len(tFiles(g)) - 3), 4) = ".xml" And InStr(tFiles(g), "common") = 0 Then

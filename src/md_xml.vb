@@ -394,7 +394,7 @@ Module md_xml
         For q_Laufanweisung = 0 To Dateien_von_TypNr.Length - 1
             ' Keep only the part after the last backslash, e.g. "C:\x\data\xml\int01.xml" becomes
             ' "int01.xml", the form written to _exc.xml.
-            Liste_Alle_XML_Dateien.Add(Mid(Dateien_von_TypNr(q_Laufanweisung), InStrRev(Dateien_von_TypNr(q_Laufanweisung), "\") + 1, Len(Dateien_von_TypNr(q_Laufanweisung)) - InStrRev(Dateien_von_TypNr(q_Laufanweisung), "\")))
+            Liste_Alle_XML_Dateien.Add(Path.GetFileName(Dateien_von_TypNr(q_Laufanweisung).Replace("\", Path.DirectorySeparatorChar)))
         Next q_Laufanweisung
 
         'Wähle eine neue zufällige Datei aus 
