@@ -11,12 +11,6 @@ Partial Class NotenControl2
     Private Sub NotenControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     End Sub
 End Class
-Partial Class ctl_tonsatz
-    Private Sub NotenControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-    End Sub
-    Private Sub NotenControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-    End Sub
-End Class
 Module Platzhalter_tmp
     Sub mel_Vorbereiten()
     End Sub

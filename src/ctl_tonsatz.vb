@@ -1252,6 +1252,104 @@ Public Class ctl_tonsatz
     End Sub
 
     ''' <summary>
+    ''' Keeps what lies under the mouse for Paint and NotenControl_MouseDown. Positions are columns
+    ''' 2 × Taktgröße / Anzahl_Noten wide from Abstand_Links + Vorzeichenplatz, as in
+    ''' ts_symbol_locations. Row 1 is the staff at Abstand_Oben; row 3 lies four gaps plus
+    ''' Systemzwischenraum lower and is taken below the middle of the space between them, if the
+    ''' control is tall enough to show it. The staff step counts as in Get_Noten_Pos and is shifted
+    ''' by the row's clef (0 treble, 1 alto, 2 tenor, 3 bass: middle line h', c', a, d) to the
+    ''' numbering of Get_ZwischenRaum_Nr. Below row 3 by half a Systemzwischenraum lies the
+    ''' function line, which is no note area.
+    ''' </summary>
+    Private Sub NotenControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        Dim Links As Integer = Style.Abstand_Links + Style.Vorzeichenplatz
+        Dim Breite As Double = 2 * Style.Taktgröße / Anzahl_Noten
+        Dim Systemhöhe As Integer = 4 * Style.Notenlinienzwischenraum + Style.Systemzwischenraum
+        Dim Oben As Integer = Style.Abstand_Oben
+        Dim Zeilenschlüssel As Integer = Schlüssel
+
+        Mausposition = e.Location
+
+        Sel_Sys = 1
+        If e.Y > Oben + Systemhöhe - Style.Systemzwischenraum / 2 And Me.Height > Oben + Systemhöhe + 4 * Style.Notenlinienzwischenraum Then
+            Sel_Sys = 3
+            Oben = Oben + Systemhöhe
+            Zeilenschlüssel = Schlüssel2
+        End If
+
+        Maus_Ton_Pos = CInt((e.Y - Oben - 2 * Style.Notenlinienzwischenraum) / (Style.Notenlinienzwischenraum / 2))
+        Dim Z_Nr As Integer = Maus_Ton_Pos
+        If Zeilenschlüssel = 1 Then Z_Nr = Z_Nr + 6
+        If Zeilenschlüssel = 2 Then Z_Nr = Z_Nr + 8
+        If Zeilenschlüssel = 3 Then Z_Nr = Z_Nr + 12
+        Sel_Ton = 7 - ((Z_Nr Mod 7) + 7) Mod 7
+        Sel_Okt = (7 - Sel_Ton - Z_Nr) \ 7
+
+        Dim Stelle As Double = Int((e.X - Links) / Breite) + 1
+        Sel_Note = 0
+        If Stelle >= 1 And Stelle <= Anzahl_Noten Then Sel_Note = CInt(Stelle)
+        Notenbereich_Ausgewählt = Sel_Note > 0 And e.Y <= Style.Abstand_Oben + 2 * Systemhöhe - Style.Systemzwischenraum / 2
+
+        If Notenbereich_Ausgewählt = True Then
+            Snipp_In = New Point(CInt(Links + Breite * (Sel_Note - 1)), Oben + Get_Noten_Pos(Maus_Ton_Pos))
+            lbl_note.Text = Get_Ton_Name(Sel_Ton, Sel_Okt, VZ)
+        Else
+            Snipp_In = Nothing
+            lbl_note.Text = ""
+        End If
+
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Left button only. With a voice chosen, writes the note under the mouse through Add_Note,
+    ''' which takes the length and the rules of the exercise type; the accidental is the one picked
+    ''' in the toolbar, not the key's. With the hand tool, selects the note of any voice at that
+    ''' pitch, or clears the selection. In editor mode a click on the function line opens
+    ''' frm_ts_fkt for that position.
+    ''' </summary>
+    Private Sub NotenControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        If e.Button <> MouseButtons.Left Then Exit Sub
+
+        ' Works out the position afresh, so a click needs no mouse move before it.
+        NotenControl_MouseMove(sender, e)
+
+        ' A valid position outside the note area is the function line.
+        If Tonsatz_Aufgabentyp = -1 And Sel_Note > 0 And Notenbereich_Ausgewählt = False Then
+            frm_ts_fkt.frm_ts_fkt_tonart = Tonart_i
+            frm_ts_fkt.frm_ts_fkt_moll = (Tongeschlecht <> 0)
+            frm_ts_fkt.frm_ts_fkt_alt_funktion = Funktionen(Sel_Note).Funktion
+            frm_ts_fkt.txt_funktion.Text = ""
+            frm_ts_fkt.txt_basston.Text = Funktionen(Sel_Note).Basston
+            frm_ts_fkt.txt_zusätze.Text = Zusätze_Zusammenfügen(Funktionen(Sel_Note).Zusatz)
+            frm_ts_fkt.Ergebnis = Nothing
+            frm_ts_fkt.ShowDialog()
+
+            ' Closing the dialog without a valid choice keeps the old function.
+            If frm_ts_fkt.Ergebnis IsNot Nothing AndAlso frm_ts_fkt.Ergebnis.Length > 1 Then
+                If frm_ts_fkt.txt_funktion.Text <> "" Then Funktionen(Sel_Note).Funktion = frm_ts_fkt.txt_funktion.Text
+                Funktionen(Sel_Note).Basston = frm_ts_fkt.txt_basston.Text
+                Funktionen(Sel_Note).Zusatz = frm_ts_fkt.txt_zusätze.Text.Split(",")
+            End If
+        ElseIf Notenbereich_Ausgewählt = False Then
+            Exit Sub
+        ElseIf Edit_Stimme = 0 Then
+            Selektierung = Nothing
+            For Stimme As Integer = 1 To 5
+                If TaktNoten(Sel_Sys, Sel_Note, Stimme).Belegt = True And TaktNoten(Sel_Sys, Sel_Note, Stimme).Tonhöhe = Sel_Ton And TaktNoten(Sel_Sys, Sel_Note, Stimme).Oktave = Sel_Okt Then
+                    Selektierung = New Rectangle(Sel_Sys, Sel_Note, Stimme, 0)
+                End If
+            Next
+        Else
+            Add_Note(Sel_Sys, Sel_Note, Sel_Ton, Sel_Okt, VZ, Edit_Stimme)
+        End If
+
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
     ''' Trims each entry and joins them with commas, with no trailing comma. {" 7", "9 "} gives
     ''' "7,9"; an empty array gives "".
     ''' </summary>
