@@ -872,7 +872,7 @@ Public Class NotenControl
         ms = e.MarginBounds.Width / Me._backBuffer.Width
         e.Graphics.DrawImage(Me._backBuffer, e.MarginBounds.Left, e.MarginBounds.Top + 100, e.MarginBounds.Width, Me._backBuffer.Height * ms)
         Sidetext_Format.FormatFlags = StringFormatFlags.DirectionVertical
-        e.Graphics.DrawString(md_main.Get_Print_SideText()(0) & Übersetzen(78), Sidetext_Font, Sidetext_Brush, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, Sidetext_Format)
+        e.Graphics.DrawString(md_main.Get_Print_SideText()(0) & IIf(RD, Übersetzen(40), Übersetzen(78)), Sidetext_Font, Sidetext_Brush, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, Sidetext_Format)
         e.Graphics.DrawString(md_main.Get_Print_SideText()(1), Sidetext_Font, Sidetext_Brush, e.PageSettings.PrintableArea.Left, e.MarginBounds.Height - 300, Sidetext_Format)
     End Sub
 

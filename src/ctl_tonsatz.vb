@@ -2301,7 +2301,7 @@ Public Class ctl_tonsatz
 
             SeiteHandle.FillRectangle(Brushes.White, 0, e.MarginBounds.Top + 100 + (317 * sf2), _backBuffer.Width, _backBuffer.Height - 370)
 
-            SeiteHandle.DrawString(md_main.Get_Print_SideText(0) & md_language.Übersetzen(137), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left + 10), CSng(e.MarginBounds.Height - 300), sf)
+            SeiteHandle.DrawString(md_main.Get_Print_SideText(0) & md_language.Übersetzen(132), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left + 10), CSng(e.MarginBounds.Height - 300), sf)
             SeiteHandle.DrawString(md_main.Get_Print_SideText(1), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left), CSng(e.MarginBounds.Height - 300), sf)
 
         ElseIf Tonsatz_Aufgabentyp = 7 Then
@@ -2406,7 +2406,7 @@ Public Class ctl_tonsatz
 
             Next
 
-            SeiteHandle.DrawString(md_main.Get_Print_SideText(0) & md_language.Übersetzen(328), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left + 10), CSng(e.MarginBounds.Height - 300), sf)
+            SeiteHandle.DrawString(md_main.Get_Print_SideText(0) & md_language.Übersetzen(218), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left + 10), CSng(e.MarginBounds.Height - 300), sf)
             SeiteHandle.DrawString(md_main.Get_Print_SideText(1), SeitenTextFont, SeitenTextBrush, CSng(e.PageSettings.PrintableArea.Left), CSng(e.MarginBounds.Height - 300), sf)
 
         ElseIf Tonsatz_Aufgabentyp = 14 Then

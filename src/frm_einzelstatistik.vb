@@ -97,6 +97,75 @@ Public Class frm_einzelstatistik
 
     End Sub
 
+    Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
+        If Me.Panel1.Enabled = False Then Exit Sub
+
+        'Zeichenfläche: links Platz für die Prozentangaben, unten bleibt Label11 frei
+        Dim Links As Integer = 30
+        Dim Oben As Integer = 8
+        Dim Breite As Integer = Me.Panel1.ClientSize.Width - Links - 10
+        Dim Höhe As Integer = Me.Label11.Top - Oben - 8
+        'Nur die letzten 20 Übungen, die aktuelle ist die letzte
+        Dim Start As Integer = Math.Max(0, Ergebnisse.Length - 20)
+        Dim Anzahl As Integer = Ergebnisse.Length - Start
+        Dim Punkte(Anzahl - 1) As Point
+        Dim Summe, Summe_XY, Summe_XX, Steigung, Achsenabschnitt As Single
+        Dim i As Integer
+
+        If _backBuffer Is Nothing Then _backBuffer = New Drawing.Bitmap(Me.Panel1.ClientSize.Width, Me.Panel1.ClientSize.Height)
+        Dim g As Graphics = Graphics.FromImage(_backBuffer)
+        Dim Schrift As New Font("Arial", 7)
+        g.Clear(Me.Panel1.BackColor)
+        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+
+        'Achsen mit 0% und 100%
+        g.DrawLine(Pens.LightGray, Links, Oben, Links + Breite, Oben)
+        g.DrawLine(Pens.Gray, Links, Oben, Links, Oben + Höhe)
+        g.DrawLine(Pens.Gray, Links, Oben + Höhe, Links + Breite, Oben + Höhe)
+        g.DrawString("100%", Schrift, Brushes.Gray, 0, Oben - 6)
+        g.DrawString("0%", Schrift, Brushes.Gray, 8, Oben + Höhe - 6)
+
+        'Punkte berechnen und Bereich für Panel1_MouseMove setzen
+        For i = 0 To Anzahl - 1
+            Punkte(i) = New Point(Links + CInt(Breite * i / (Anzahl - 1)), Oben + Höhe - CInt(Höhe * Ergebnisse(Start + i).Prozentsatz / 100))
+            Ergebnisse(Start + i).Bereich = New Rectangle(Punkte(i).X - 4, Punkte(i).Y - 4, 8, 8)
+            Summe += Ergebnisse(Start + i).Prozentsatz
+            Summe_XY += i * Ergebnisse(Start + i).Prozentsatz
+            Summe_XX += i * i
+        Next
+
+        'Durchschnittslinie
+        If Me.chk_durchschnitt.Checked Then
+            Dim Durchschnitt_Y As Integer = Oben + Höhe - CInt(Höhe * Summe / Anzahl / 100)
+            Dim Stift_Durchschnitt As New Pen(Color.Green)
+            Stift_Durchschnitt.DashStyle = Drawing2D.DashStyle.Dash
+            g.DrawLine(Stift_Durchschnitt, Links, Durchschnitt_Y, Links + Breite, Durchschnitt_Y)
+        End If
+
+        'Tendenzlinie (Ausgleichsgerade nach der Methode der kleinsten Quadrate)
+        If Me.chk_tendenz.Checked Then
+            Dim Summe_X As Single = Anzahl * (Anzahl - 1) / 2
+            Steigung = (Anzahl * Summe_XY - Summe_X * Summe) / (Anzahl * Summe_XX - Summe_X * Summe_X)
+            Achsenabschnitt = (Summe - Steigung * Summe_X) / Anzahl
+            Dim Stift_Tendenz As New Pen(Color.Orange)
+            Stift_Tendenz.DashStyle = Drawing2D.DashStyle.Dot
+            g.DrawLine(Stift_Tendenz, Links, Oben + Höhe - CInt(Höhe * Achsenabschnitt / 100), Links + Breite, Oben + Höhe - CInt(Höhe * (Achsenabschnitt + Steigung * (Anzahl - 1)) / 100))
+        End If
+
+        'Linienzug der Ergebnisse, das aktuelle Ergebnis rot
+        g.DrawLines(Pens.DarkBlue, Punkte)
+        For i = 0 To Anzahl - 1
+            If i = Anzahl - 1 Then
+                g.FillEllipse(Brushes.Red, Ergebnisse(Start + i).Bereich)
+            Else
+                g.FillEllipse(Brushes.DarkBlue, Ergebnisse(Start + i).Bereich)
+            End If
+        Next
+        g.Dispose()
+
+        e.Graphics.DrawImage(_backBuffer, 0, 0)
+    End Sub
+
     Private Sub chk_durchschnitt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_durchschnitt.CheckedChanged
         Me.Panel1.Refresh()
     End Sub

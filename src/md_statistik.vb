@@ -175,4 +175,86 @@ Module md_statistik
         Next
         pnl_statistik.Cursor = Cursors.Arrow
     End Sub
+
+    ''' <summary>
+    ''' Draws all visible statistics into _backBuffer, which Drucken_PrintPage prints too. A series
+    ''' with only one element counts as empty, as in frm_einzelstatistik. Every drawn element gets its
+    ''' Bereich for pnl_statistik_MouseMove.
+    ''' </summary>
+    Private Sub pnl_statistik_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles pnl_statistik.Paint
+        Dim i As Integer 'Laufvariable
+        Dim j As Integer 'Laufvariable
+        Dim k As Integer = 0 'Zähler für die Legende
+        Dim Max_Anzahl As Integer = 2 'Größte Anzahl an Ergebnissen aller sichtbaren Statistiken
+        Dim Links As Integer = 40
+        Dim Oben As Integer = 50
+        Dim Breite As Integer = pnl_statistik.ClientSize.Width - Links - 15
+        Dim Höhe As Integer = pnl_statistik.ClientSize.Height - Oben - 70
+        Dim Schrift As New Font("Arial", 7)
+
+        If _backBuffer Is Nothing Then _backBuffer = New Bitmap(pnl_statistik.ClientSize.Width, pnl_statistik.ClientSize.Height)
+        Dim g As Graphics = Graphics.FromImage(_backBuffer)
+        g.Clear(pnl_statistik.BackColor)
+        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+
+        'Überschrift und Datum
+        g.DrawString(Übersetzen(466) & " " & frm_main.Benutzername, New Font("Arial", 12, FontStyle.Bold), Brushes.Black, 10, 5)
+        g.DrawString(Übersetzen(467) & Get_Date_DDMMYYYY(), New Font("Arial", 8), Brushes.Black, 10, 25)
+
+        'Achsen mit Hilfslinien alle 25%
+        For j = 0 To 4
+            g.DrawLine(Pens.LightGray, Links, Oben + Höhe - Höhe * j \ 4, Links + Breite, Oben + Höhe - Höhe * j \ 4)
+            g.DrawString((j * 25).ToString & "%", Schrift, Brushes.Gray, 5, Oben + Höhe - Höhe * j \ 4 - 6)
+        Next
+        g.DrawLine(Pens.Gray, Links, Oben, Links, Oben + Höhe)
+
+        For i = 0 To Anzahl_Übungen
+            If Statistiken(i).Visible = True Then Max_Anzahl = Math.Max(Max_Anzahl, Statistiken(i).StatistikElemente.Length)
+        Next
+
+        For i = 0 To Anzahl_Übungen
+            If Statistiken(i).Visible = True And Statistiken(i).StatistikElemente.Length > 1 Then
+                Dim Punkte(Statistiken(i).StatistikElemente.Length - 1) As Point
+                For j = 0 To Statistiken(i).StatistikElemente.Length - 1
+                    Punkte(j) = New Point(Links + Breite * j \ (Max_Anzahl - 1), Oben + Höhe - CInt(Höhe * Statistiken(i).StatistikElemente(j).Prozentsatz / 100))
+                    Statistiken(i).StatistikElemente(j).Bereich = New Rectangle(Punkte(j).X - 3, Punkte(j).Y - 3, 6, 6)
+                    'Vertikale Linien zur gewählten Statistik
+                    If Vertikale_Linien_Anzeigen = True And Statistik_Auswahl = i Then
+                        g.DrawLine(New Pen(Statistiken(i).Farbe1) With {.DashStyle = Drawing2D.DashStyle.Dot}, Punkte(j).X, Punkte(j).Y, Punkte(j).X, Oben + Höhe)
+                    End If
+                Next
+                g.DrawLines(New Pen(Statistiken(i).Farbe1, 2), Punkte)
+                For j = 0 To Statistiken(i).StatistikElemente.Length - 1
+                    g.FillRectangle(Statistiken(i).Farbe2, Statistiken(i).StatistikElemente(j).Bereich)
+                Next
+                'Legende in vier Spalten unter der Grafik
+                g.FillRectangle(Statistiken(i).Farbe2, 10 + (k Mod 4) * ((pnl_statistik.ClientSize.Width - 20) \ 4), Oben + Höhe + 12 + (k \ 4) * 13, 8, 8)
+                g.DrawString(Get_Aufgabenname(i), Schrift, Brushes.Black, 22 + (k Mod 4) * ((pnl_statistik.ClientSize.Width - 20) \ 4), Oben + Höhe + 10 + (k \ 4) * 13)
+                k += 1
+            End If
+        Next
+        g.Dispose()
+
+        e.Graphics.DrawImage(_backBuffer, 0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Prints the picture last drawn by pnl_statistik_Paint, so the panel must have been shown.
+    ''' </summary>
+    Private Sub Drucken_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles Drucken.PrintPage
+        Dim SeitenTextFont As New Font("Arial", 6)
+        Dim sf As New StringFormat()
+        Dim Skalierung As Single
+
+        e.Graphics.DrawString(Übersetzen(465), New Font("Arial", 16, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top)
+
+        ' Scaled to the margin width with its aspect ratio kept, as the other print pages do.
+        Skalierung = CSng(e.MarginBounds.Width / _backBuffer.Width)
+        e.Graphics.DrawImage(_backBuffer, e.MarginBounds.Left, e.MarginBounds.Top + 100, e.MarginBounds.Width, _backBuffer.Height * Skalierung)
+
+        'Seitentext links am Rand
+        sf.FormatFlags = StringFormatFlags.DirectionVertical
+        e.Graphics.DrawString(Get_Print_SideText(0) & Übersetzen(465), SeitenTextFont, Brushes.Black, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, sf)
+        e.Graphics.DrawString(Get_Print_SideText(1), SeitenTextFont, Brushes.Black, e.PageSettings.PrintableArea.Left, e.MarginBounds.Height - 300, sf)
+    End Sub
 End Module

@@ -337,7 +337,8 @@ Module md_xml
                 n += 1
                 ReDim Preserve EInfo(n)
                 'Erzeugen der Informationen Prozentsatz und Datum, wobei die zwei Zeilen sozusagen als gültig vorausgesetzt werden
-                EInfo(n).Prozentsatz = Val(Right(ErgebnisZeile, Len(ErgebnisZeile) - 9 - Len(TypNr.ToString)))
+                ' Val reads only "." as decimal point; files written before under e.g. de-DE hold ",".
+                EInfo(n).Prozentsatz = Val(Replace(Right(ErgebnisZeile, Len(ErgebnisZeile) - 9 - Len(TypNr.ToString)), ",", "."))
                 EInfo(n).Datum = Right(ErgebnisDatumZeile, Len(ErgebnisDatumZeile) - 9 - Len(TypNr.ToString))
             End If
         Loop Until Datei.EndOfStream
@@ -354,7 +355,7 @@ Module md_xml
         Dim Schreiben As StreamWriter = File.AppendText(Benutzerdatei)
         ' The value line must come before the date line, because the reader takes the first line
         ' of each pair as the percentage.
-        Schreiben.WriteLine("<result " & TypNr.ToString & ">" & Prozentergebnis.ToString)
+        Schreiben.WriteLine("<result " & TypNr.ToString & ">" & Prozentergebnis.ToString(Globalization.CultureInfo.InvariantCulture))
         Schreiben.WriteLine("<result " & TypNr.ToString & ">" & Now.ToString("d"))
         Schreiben.Close()
     End Sub
