@@ -282,7 +282,7 @@ Module md_intervalle
 
 		str_arr(0) = Übersetzen(109)
 		If frm_main.var_Intervalle.Richtung = -1 Then
-			str_arr(1) = Übersetzen(110)
+			str_arr(1) = Übersetzen(111)
 		End If
 
 		If frm_main.var_Intervalle.Richtung = 0 Then
@@ -290,7 +290,7 @@ Module md_intervalle
 		End If
 
 		If frm_main.var_Intervalle.Richtung = 1 Then
-			str_arr(1) = Übersetzen(111)
+			str_arr(1) = Übersetzen(110)
 		End If
 
 		str_arr(2) = Übersetzen(247)
