@@ -33,7 +33,7 @@ Public Class frm_welcome
             End If
 
         Else
-            Call SpracheÄndern(1)
+            Call SpracheÄndern(0)
             'alle Elemente zur Spracheinstellung verstecken
             frm_main.SpracheToolStripMenuItem.Visible = False
             frm_main.ToolStripMenuItem5.Visible = False
