@@ -83,7 +83,7 @@ Partial Class frm_transponierende_instrumente
         Me.lst_ausgang.CheckOnClick = True
         Me.lst_ausgang.ColumnWidth = 150
         Me.lst_ausgang.FormattingEnabled = True
-        Me.lst_ausgang.Items.AddRange(New Object() {"Klingend in C", "Klarinette in B", "Horn in F", "Trompete in B", "Tenorhorn in B", "Oboe d'amore in A", "Klarinette in A", "Englischorn in F", "Sopran-Saxophon in B", "Alt-Saxophon in Es", "Tenor-Saxophon in B", "Bariton-Saxophon in Es"})
+        Me.lst_ausgang.Items.AddRange(New Object() {"Klingend in C", "Klarinette in B", "Horn in F", "Trompete in B", "Tenorhorn in B", "Oboe d'amore in A", "Klarinette in A", "Englischhorn in F", "Sopran-Saxophon in B", "Alt-Saxophon in Es", "Tenor-Saxophon in B", "Bariton-Saxophon in Es"})
         Me.lst_ausgang.Location = New System.Drawing.Point(6, 31)
         Me.lst_ausgang.MultiColumn = True
         Me.lst_ausgang.Name = "lst_ausgang"
@@ -117,7 +117,7 @@ Partial Class frm_transponierende_instrumente
         Me.lst_ziel.CheckOnClick = True
         Me.lst_ziel.ColumnWidth = 150
         Me.lst_ziel.FormattingEnabled = True
-        Me.lst_ziel.Items.AddRange(New Object() {"Klingend in C", "Klarinette in B", "Horn in F", "Trompete in B", "Tenorhorn in B", "Oboe d'amore in A", "Klarinette in A", "Englischorn in F", "Sopran-Saxophon in B", "Alt-Saxophon in Es", "Tenor-Saxophon in B", "Bariton-Saxophon in Es"})
+        Me.lst_ziel.Items.AddRange(New Object() {"Klingend in C", "Klarinette in B", "Horn in F", "Trompete in B", "Tenorhorn in B", "Oboe d'amore in A", "Klarinette in A", "Englischhorn in F", "Sopran-Saxophon in B", "Alt-Saxophon in Es", "Tenor-Saxophon in B", "Bariton-Saxophon in Es"})
         Me.lst_ziel.Location = New System.Drawing.Point(6, 34)
         Me.lst_ziel.MultiColumn = True
         Me.lst_ziel.Name = "lst_ziel"
