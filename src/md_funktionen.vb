@@ -419,9 +419,9 @@ Neu_Wählen:
                     Richtige_Antworten = Richtige_Antworten + 1
                 ElseIf cbo_anzeige(i).SelectedItem.ToString = "sP" And Aufgaben(i).Funktion.Funktion = "tG" Then
                     Richtige_Antworten = Richtige_Antworten + 1
-                ElseIf cbo_anzeige(i).SelectedItem.ToString = "Tg" And Aufgaben(i).Funktion.Funktion = "Tp" Then
+                ElseIf cbo_anzeige(i).SelectedItem.ToString = "Tg" And Aufgaben(i).Funktion.Funktion = "Dp" Then
                     Richtige_Antworten = Richtige_Antworten + 1
-                ElseIf cbo_anzeige(i).SelectedItem.ToString = "Tp" And Aufgaben(i).Funktion.Funktion = "Tg" Then
+                ElseIf cbo_anzeige(i).SelectedItem.ToString = "Dp" And Aufgaben(i).Funktion.Funktion = "Tg" Then
                     Richtige_Antworten = Richtige_Antworten + 1
                 Else
                     Falsche_Antworten = Falsche_Antworten + 1

@@ -78,7 +78,7 @@ Module md_funktionen_ablesen
                     Erreichte_Punkte = Erreichte_Punkte + 1
                     cbo_funktion(i).BackColor = Color.LightGreen
                 Else
-                    ' tG and sp count as the same answer in either direction, as do Tg and Tp
+                    ' tG and sp count as the same answer in either direction, as do Tg and Dp
                     ' below.
                     If cbo_funktion(i).SelectedItem.ToString = "tG" And Aufgaben(i).Funktion.Funktion = "sp" Then
                         Erreichte_Punkte = Erreichte_Punkte + 1
@@ -88,11 +88,11 @@ Module md_funktionen_ablesen
                             Erreichte_Punkte = Erreichte_Punkte + 1
                             cbo_funktion(i).BackColor = Color.LightGreen
                         Else
-                            If cbo_funktion(i).SelectedItem.ToString = "Tg" And Aufgaben(i).Funktion.Funktion = "Tp" Then
+                            If cbo_funktion(i).SelectedItem.ToString = "Tg" And Aufgaben(i).Funktion.Funktion = "Dp" Then
                                 Erreichte_Punkte = Erreichte_Punkte + 1
                                 cbo_funktion(i).BackColor = Color.LightGreen
                             Else
-                                If cbo_funktion(i).SelectedItem.ToString = "Tp" And Aufgaben(i).Funktion.Funktion = "Tg" Then
+                                If cbo_funktion(i).SelectedItem.ToString = "Dp" And Aufgaben(i).Funktion.Funktion = "Tg" Then
                                     Erreichte_Punkte = Erreichte_Punkte + 1
                                     cbo_funktion(i).BackColor = Color.LightGreen
                                 Else
