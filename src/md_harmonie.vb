@@ -1275,7 +1275,7 @@ Module md_harmonie
                     Funktionsinfo(0).TonNr = 3
                     Funktionsinfo(1).Besonderheit = 4
                     Funktionsinfo(1).TonNr = 6
-                    Funktionsinfo(2).Besonderheit = 7
+                    Funktionsinfo(2).Besonderheit = 5
                     Funktionsinfo(2).TonNr = 7
                 ElseIf Zusätze = "3,5,7" Then
                     ReDim Funktionsinfo(3)
