@@ -1095,7 +1095,6 @@ Module md_harmonie
                 Funktionsinfo(0).TonNr = 3
                 Funktionsinfo(1).Besonderheit = 3
                 Funktionsinfo(1).TonNr = 5
-                Funktionsinfo(1).Vorzeichen = 1
                 Funktionsinfo(2).Besonderheit = 5
                 Funktionsinfo(2).TonNr = 7
                 Funktionsinfo(3).Besonderheit = 7
