@@ -233,7 +233,7 @@ Module md_funktionen
             cbo_anzeige(i).BringToFront()
         Next
 
-        frm_main.pnl_akk_eingabe.Height = 10 + (x * 70) + 68
+        frm_main.pnl_fkt_eingabe.Height = 10 + (x * 70) + 68
 
         '4. Funktionsfolge aufbauen
         ReDim Aufgaben(Anzahl)
