@@ -375,6 +375,7 @@ Module md_funktionen_ablesen
                     .Items.Add("5")
 
                     If Schwierigkeit = 2 Then .Items.Add("6")
+                    If Schwierigkeit = 2 Then .Items.Add("7")
                 End With
 
                 frm_main.pnl_fkt_ablesen_eingabe.Controls.Add(cbo_bass(i))
