@@ -264,11 +264,11 @@ Module md_kadenzen
         Tonart = 0
 
         Dim ve As Integer = frm_main.var_Kadenz.VZ_Maximum
-        ' The lower bound is taken before ve may be raised below.
+        ' The lower bound is taken before ve may be lowered below.
         Dim ve1 As Integer = ve * -1
         'Setzt Max Vorzeichenanzahl auf 4 wegen Kadenz mit Moll-Dominante und Umfang =! 0
         If Tongeschlecht <> 0 Or (Umfang <> 0 And frm_main.var_Kadenz.VZ_Maximum > 2) Then
-            ve = 4
+            ve = Math.Min(ve, 4)
         End If
         ' Next excludes its upper bound, hence ve + 1. For example, major with Umfang 0 and
         ' VZ_Maximum 2 gives a Tonart from -2 to 2.
