@@ -654,11 +654,12 @@ Stimmen_Überschneidung_und_Quint_Oktav_Parallel:
                             Wert_Akkord2 = Wert_Akkord2 + (Int(md_h1.Get_MIDI_Tonhöhe(Akkord2.Töne(3).Oktave, Akkord2.Töne(3).TonNr, Akkord2.Töne(3).Vorzeichen)) - Int(md_h1.Get_MIDI_Tonhöhe(Akkord2.Töne(l2).Oktave, Akkord2.Töne(l2).TonNr, Akkord2.Töne(l2).Vorzeichen))) \ 3
                         End If
                         Bass_Takt_Ton = md_h1.Get_MIDI_Tonhöhe(Start_Akkord.Töne(l1).Oktave, Start_Akkord.Töne(l1).TonNr, Start_Akkord.Töne(l1).Vorzeichen)
-                        ' If the voice moves back toward its pitch in the first chord, each
-                        ' semitone costs F_Sprungfaktor minus the discount. Upper voices pay 5 - 4
+                        ' If the voice moves back toward its pitch in the first chord and ends at
+                        ' most 2 semitones past it, each semitone costs F_Sprungfaktor minus the
+                        ' discount. Upper voices pay 5 - 4
                         ' = 1, and voice 0 pays 5 - 0 = 5. Any other move costs 5 per semitone. A
                         ' 4-semitone move therefore costs 4 or 20.
-                        If ((Bass_Takt_Ton < abstand_1_Akkord1) And (abstand_Akkord1 < 0) And (Bass_Takt_Ton - abstand_2_Akkord1 <= 2)) Or (Bass_Takt_Ton > abstand_1_Akkord1 And abstand_Akkord1 > 0 And Bass_Takt_Ton + abstand_2_Akkord1 >= 2) Then
+                        If ((Bass_Takt_Ton < abstand_1_Akkord1) And (abstand_Akkord1 < 0) And (Bass_Takt_Ton - abstand_2_Akkord1 <= 2)) Or (Bass_Takt_Ton > abstand_1_Akkord1 And abstand_Akkord1 > 0 And abstand_2_Akkord1 - Bass_Takt_Ton <= 2) Then
                             If l1 = 0 Then
                                 Wert_Akkord2 = Wert_Akkord2 + (Math.Abs(abstand_Akkord1) * (F_Sprungfaktor - F_Eine_Linie_Ermäßigung_Bass))
                             Else
