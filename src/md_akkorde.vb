@@ -425,8 +425,8 @@ Module md_akkorde
 
         'Akkord umkehren
         If Anordnung = 1 Then
-            ' Only for names exactly "Dur" or "Moll" is the octave dropped, leaving a triad.
-            If Akk_Temp = "Dur" Or Akk_Temp = "Moll" Then ' Weniger Noten, daher anpassen
+            ' Only for the major and minor names (texts 220, 221) is the octave dropped, leaving a triad.
+            If Akk_Temp = Übersetzen(220) Or Akk_Temp = Übersetzen(221) Then ' Weniger Noten, daher anpassen
                 ReDim Preserve Neu.MIDI_Noten(2)
             End If
 
