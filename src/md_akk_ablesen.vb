@@ -391,7 +391,7 @@ Module md_akk_ablesen
         AnweisungsLabel.Font = New Font("Arial", 8, FontStyle.Bold)
         AnweisungsLabel.Location = New Point(10, 10)
 
-        frm_main.pnl_akk_aufschreiben_eingabe.Controls.Add(AnweisungsLabel)
+        frm_main.pnl_akk_ablesen_eingabe.Controls.Add(AnweisungsLabel)
 
     End Sub
 
