@@ -1095,7 +1095,6 @@ Module md_harmonie
                 Funktionsinfo(0).TonNr = 3
                 Funktionsinfo(1).Besonderheit = 3
                 Funktionsinfo(1).TonNr = 5
-                Funktionsinfo(1).Vorzeichen = 1
                 Funktionsinfo(2).Besonderheit = 5
                 Funktionsinfo(2).TonNr = 7
                 Funktionsinfo(3).Besonderheit = 7
@@ -1275,7 +1274,7 @@ Module md_harmonie
                     Funktionsinfo(0).TonNr = 3
                     Funktionsinfo(1).Besonderheit = 4
                     Funktionsinfo(1).TonNr = 6
-                    Funktionsinfo(2).Besonderheit = 7
+                    Funktionsinfo(2).Besonderheit = 5
                     Funktionsinfo(2).TonNr = 7
                 ElseIf Zusätze = "3,5,7" Then
                     ReDim Funktionsinfo(3)
