@@ -1188,6 +1188,7 @@ Partial Class frm_main
         'cbo_tonart
         '
         Me.cbo_tonart.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_tonart.Items.AddRange(New Object() {"Ces-Dur", "Ges-Dur", "Des-Dur", "As-Dur", "Es-Dur", "B-Dur", "F-Dur", "C-Dur", "G-Dur", "D-Dur", "A-Dur", "E-Dur", "H-Dur", "Fis-Dur", "Cis-Dur", "as-Moll", "es-Moll", "b-Moll", "f-Moll", "c-Moll", "g-Moll", "d-Moll", "a-Moll", "e-Moll", "h-Moll", "fis-Moll", "cis-Moll", "gis-Moll", "dis-Moll", "ais-Moll"})
         Me.cbo_tonart.Name = "cbo_tonart"
         Me.cbo_tonart.Size = New System.Drawing.Size(121, 25)
         '

@@ -25,7 +25,7 @@ Partial Public Class frm_tonarten
 
         ' The image name is the task name with every "xml" replaced by "msl"; a missing file makes
         ' the Bitmap constructor throw before any state below is set.
-        Dim tmp_bmp As New Bitmap(Pfad)
+        Dim tmp_bmp As New Bitmap(Pfad.Replace("\", IO.Path.DirectorySeparatorChar))
         'Bild zuweisen
         frm_main.img_noten.BackgroundImage = tmp_bmp
 
@@ -95,7 +95,7 @@ Partial Public Class frm_tonarten
             If Tonart_i = -6 Then Tonart_s = "es-Moll"
             If Tonart_i = -5 Then Tonart_s = "b-Moll"
             If Tonart_i = -4 Then Tonart_s = "f-Moll"
-            If Tonart_i = -3 Then Tonart_s = "C-Moll"
+            If Tonart_i = -3 Then Tonart_s = "c-Moll"
             If Tonart_i = -2 Then Tonart_s = "g-Moll"
             If Tonart_i = -1 Then Tonart_s = "d-Moll"
             If Tonart_i = 0 Then Tonart_s = "a-Moll"
