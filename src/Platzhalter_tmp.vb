@@ -12,8 +12,4 @@ Partial Class NotenControl2
     End Sub
 End Class
 Module Platzhalter_tmp
-    Sub mel_Vorbereiten()
-    End Sub
-    Sub Rhythmus_Vorbereiten()
-    End Sub
 End Module

@@ -19,6 +19,117 @@ Module md_melodie
         frm_main.Controls.Remove(Notencontrol1)
         Notencontrol1 = Nothing
     End Sub
+    Public Sub mel_Vorbereiten()
+        Dim Zufall As New Random
+        Dim Rest As Integer, Länge As Integer, Einheit As Integer, Sprung As Integer, Position As Integer, Schritt As Integer
+        Dim VZ(7) As Integer, T As Integer, n As Integer, i As Integer
+
+        Pause = frm_main.var_Melodie.Pause
+        Vorzählen = frm_main.var_Melodie.Vorzählen
+        Kadenz = frm_melodie.chk_Kadenz.Checked And frm_main.var_Melodie.Tonalität = 0
+        Taktart = frm_main.var_Melodie.Taktart & "4"
+        ' Freitonal bleibt ohne Vorzeichen (C-Dur), tonal wird eine Tonart gewürfelt.
+        Tonart = 0 : Tongeschlecht = 0
+        If frm_main.var_Melodie.Tonalität = 0 Then Tonart = Zufall.Next(-4, 5) : Tongeschlecht = Zufall.Next(2)
+
+        ' Notenwerte in MIDI-Ticks (Viertel = 100), Triolen genau und gerundet
+        For i = 1 To 18
+            Dauer_Genau(i) = Get_Sechzehntel(i) * 25
+            If i = 6 Or i = 10 Or i = 18 Then Dauer_Genau(i) = Get_Sechzehntel(i - 2) * 25 * 2 / 3
+            Dauer(i) = CInt(Dauer_Genau(i))
+        Next
+
+        ' Tempo = Ticks je Viertel der MIDI-Datei (100 = 120 Viertel pro Minute)
+        Tempo = 75
+        If frm_main.var_Melodie.Tempo = Übersetzen(58) Then Tempo = 50
+        If frm_main.var_Melodie.Tempo = Übersetzen(60) Then Tempo = 100
+        If frm_main.var_Melodie.Tempo = Übersetzen(61) Then Tempo = Zufall.Next(50, 76)
+        If frm_main.var_Melodie.Tempo = Übersetzen(62) Then Tempo = Zufall.Next(75, 101)
+
+        ' Größter Sprung in Tonleiterstufen
+        Sprung = 7
+        If frm_main.var_Melodie.Sprünge = Übersetzen(83) Then Sprung = 1
+        If frm_main.var_Melodie.Sprünge = Übersetzen(84) Then Sprung = 2
+        If frm_main.var_Melodie.Sprünge = Übersetzen(85) Then Sprung = 3
+
+        ' Kleinster Notenwert in Sechzehnteln: 1-3 Viertel, 4-7 Achtel, 8-10 Sechzehntel
+        Einheit = 4
+        If frm_main.var_Melodie.Schwierigkeitsgrad >= 4 Then Einheit = 2
+        If frm_main.var_Melodie.Schwierigkeitsgrad >= 8 Then Einheit = 1
+
+        ' Rhythmus: jeder Takt wird in der 1. Stimme mit zufälligen Notenwerten gefüllt
+        Noten = New NotenControl.Noten_Info(4, 100, 2) {}
+        TPos = New Integer(4, 2) {}
+        For T = 1 To 4
+            Rest = Val(frm_main.var_Melodie.Taktart) * 4
+            Do While Rest > 0
+                Länge = Zufall.Next(1, Rest + 1)
+                ' ab Schwierigkeitsgrad 6 auf einer Zählzeit gelegentlich eine Achteltriole
+                If frm_main.var_Melodie.Schwierigkeitsgrad >= 6 And Rest Mod 4 = 0 And Zufall.Next(6) = 0 Then
+                    For n = 1 To 3
+                        TPos(T, 1) += 1
+                        Noten(T, TPos(T, 1), 1).Dauer = 10
+                        Noten(T, TPos(T, 1), 1).Triole = (n = 1)
+                    Next
+                    Rest -= 4
+                ElseIf Länge Mod Einheit = 0 And Get_Inv_Sechzehntel(Länge) <> 0 Then
+                    TPos(T, 1) += 1
+                    Noten(T, TPos(T, 1), 1).Dauer = Get_Inv_Sechzehntel(Länge)
+                    Rest -= Länge
+                End If
+            Loop
+        Next
+
+        ' Tonhöhen: Beginn auf dem Grundton, dann Schritte bis Sprung Stufen zwischen a und f''.
+        ' Position zählt Stammtöne ab c' (0 = c', 7 = c''); tonal gelten die Vorzeichen der Tonart.
+        Dim Skala() As Ton_Info = Skalen_Töne(IIf(Tongeschlecht = 0, Übersetzen(39), Übersetzen(35)), Tonart)
+        For i = 0 To Skala.Length - 1
+            VZ(Skala(i).TonNr) = Skala(i).Vorzeichen
+        Next
+        Position = Skala(0).TonNr - 1
+        For T = 1 To 4
+            For n = 1 To TPos(T, 1)
+                Noten(T, n, 1).Tonhöhe = (Position + 14) Mod 7 + 1
+                Noten(T, n, 1).Oktave = Int(Position / 7)
+                Noten(T, n, 1).Vorzeichen = IIf(frm_main.var_Melodie.Tonalität = 0, VZ(Noten(T, n, 1).Tonhöhe), Zufall.Next(3))
+                Noten(T, n, 1).Farbe = Brushes.Black
+                Do
+                    Schritt = Zufall.Next(-Sprung, Sprung + 1)
+                Loop Until Position + Schritt >= -2 And Position + Schritt <= 10
+                Position += Schritt
+            Next
+        Next
+
+        ' Abspielnoten: Haltebögen zusammengefasst, Dauer in Ticks
+        midi_noten = Noten.Clone : midi_tpos = TPos.Clone
+        Call Tondauern_Umwandeln(midi_noten, midi_tpos, midi_dauer)
+
+        ' Notencontrol für die Eingabe unter dem Kopfbereich einfügen
+        frm_main.pnl_mel_header.Location = New Point(12, frm_main.pnl_mel_header.Location.Y)
+        frm_main.pnl_mel_header.Visible = True
+        Notencontrol1 = New NotenControl
+        Notencontrol1.Location = New Point(12, frm_main.pnl_mel_header.Location.Y + frm_main.pnl_mel_header.Height - 1)
+        Notencontrol1.Width = frm_main.pnl_mel_header.Width
+        Notencontrol1.Daten_Laden(Taktart, Tonart, Tongeschlecht, False)
+        frm_main.Controls.Add(Notencontrol1)
+
+        ' Kopfbereich: der Sekundentakt schreibt in Rows(3), diese Zeile muss die vierte bleiben
+        frm_main.grd_mel_anzeige.Rows.Clear()
+        frm_main.grd_mel_anzeige.Rows.Add(Übersetzen(436), Übersetzen(434 + frm_main.var_Melodie.Tonalität), Übersetzen(437), frm_main.var_Melodie.Sprünge)
+        frm_main.grd_mel_anzeige.Rows.Add(Übersetzen(438), frm_main.var_Melodie.Tempo, Übersetzen(44), frm_main.var_Melodie.Taktart & "/4")
+        frm_main.grd_mel_anzeige.Rows.Add(Übersetzen(439), Notencontrol1.Get_Tonart, Übersetzen(440), Get_Anfangston_Melodie())
+        frm_main.grd_mel_anzeige.Rows.Add(Übersetzen(441), "", Übersetzen(442), Pause.ToString & " " & Übersetzen(314))
+        frm_main.bar_mel_zeit.Maximum = Pause
+        frm_main.bar_mel_zeit.Value = Pause
+
+        ' Abspielen vorbereiten und starten: die erste Abspielung folgt nach einer Sekunde
+        Aktuelle_Abspielung = 0
+        Verbleibende_Zeit = 1
+        tmr_abspielen.Interval = 1000
+        Toub.Sound.Midi.MidiPlayer.CloseMidi()
+        frm_main.mnu_main.Enabled = False
+        Call mel_Starten()
+    End Sub
     Public Sub Melodie_Überprüfen()
         Dim i_stimmen, i_takt, i_note, errors As Integer, punkte As Integer = 0, punkte_prozent As Integer
         tmr_abspielen.Enabled = False : tmr_abspielen.Stop()

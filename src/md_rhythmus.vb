@@ -32,6 +32,93 @@ Module md_rhythmus
         Notencontrol1 = Nothing
     End Sub
 
+    Public Sub Rhythmus_Vorbereiten()
+        Dim Zufall As New Random
+        Dim Rest As Integer, Länge As Integer, Einheit As Integer
+
+        Pause = frm_main.var_Rhythmus.Pause
+        Vorzählen = frm_main.var_Rhythmus.Vorzählen
+        Taktart = frm_main.var_Rhythmus.Taktart & "4"
+        Tonart = 0
+        Tongeschlecht = 0
+
+        'Notenwerte in MIDI-Ticks (Viertel = 100), Triolen genau und gerundet
+        For i = 1 To 18
+            Dauer_Genau(i) = Get_Sechzehntel(i) * 25
+            If i = 6 Or i = 10 Or i = 18 Then Dauer_Genau(i) = Get_Sechzehntel(i - 2) * 25 * 2 / 3
+            Dauer(i) = CInt(Dauer_Genau(i))
+        Next
+
+        'Tempo = Ticks je Viertel der MIDI-Datei (100 = 120 Viertel pro Minute)
+        Tempo = 75
+        If frm_main.var_Rhythmus.Tempo = Übersetzen(58) Then Tempo = 50
+        If frm_main.var_Rhythmus.Tempo = Übersetzen(60) Then Tempo = 100
+        If frm_main.var_Rhythmus.Tempo = Übersetzen(61) Then Tempo = Zufall.Next(50, 76)
+        If frm_main.var_Rhythmus.Tempo = Übersetzen(62) Then Tempo = Zufall.Next(75, 101)
+
+        'Kleinster Notenwert in Sechzehnteln: 1-3 Viertel, 4-7 Achtel, 8-10 Sechzehntel
+        Einheit = 4
+        If frm_main.var_Rhythmus.Schwierigkeitsgrad >= 4 Then Einheit = 2
+        If frm_main.var_Rhythmus.Schwierigkeitsgrad >= 8 Then Einheit = 1
+
+        'Rhythmus erzeugen: jeder Takt wird in der 2. Stimme mit zufälligen Notenwerten gefüllt
+        Noten = New NotenControl.Noten_Info(4, 100, 2) {}
+        TPos = New Integer(4, 2) {}
+        For T = 1 To 4
+            Rest = Val(frm_main.var_Rhythmus.Taktart) * 4
+            Do While Rest > 0
+                Länge = Zufall.Next(1, Rest + 1)
+                'ab Schwierigkeitsgrad 6 auf einer Zählzeit gelegentlich eine Achteltriole
+                If frm_main.var_Rhythmus.Schwierigkeitsgrad >= 6 And Rest Mod 4 = 0 And Zufall.Next(6) = 0 Then
+                    For n = 1 To 3
+                        TPos(T, 2) += 1
+                        Noten(T, TPos(T, 2), 2).Dauer = 10
+                        Noten(T, TPos(T, 2), 2).Triole = (n = 1)
+                        Noten(T, TPos(T, 2), 2).Tonhöhe = 7
+                        Noten(T, TPos(T, 2), 2).Farbe = Brushes.Black
+                    Next
+                    Rest -= 4
+                ElseIf Länge Mod Einheit = 0 And Get_Inv_Sechzehntel(Länge) <> 0 Then
+                    TPos(T, 2) += 1
+                    Noten(T, TPos(T, 2), 2).Dauer = Get_Inv_Sechzehntel(Länge)
+                    Noten(T, TPos(T, 2), 2).Tonhöhe = 7
+                    Noten(T, TPos(T, 2), 2).Farbe = Brushes.Black
+                    Rest -= Länge
+                End If
+            Loop
+        Next
+
+        'Abspielnoten: Haltebögen zusammengefasst, Dauer in Ticks
+        midi_noten = Noten.Clone
+        midi_tpos = TPos.Clone
+        Tondauern_Umwandeln(midi_noten, midi_tpos, midi_dauer)
+
+        'Kopfbereich anzeigen
+        frm_main.pnl_rhythmus_header.Location = New Point(12, frm_main.pnl_rhythmus_header.Location.Y)
+        frm_main.pnl_rhythmus_header.Visible = True
+        frm_main.grd_rhy_anzeige.Rows.Clear()
+        frm_main.grd_rhy_anzeige.Rows.Add(Übersetzen(44), frm_main.var_Rhythmus.Taktart & "/4", Übersetzen(438), frm_main.var_Rhythmus.Tempo)
+        'der Sekundentakt schreibt in Rows(1): diese Zeile muss die zweite bleiben
+        frm_main.grd_rhy_anzeige.Rows.Add(Übersetzen(441), "", Übersetzen(442), Pause.ToString & " " & Übersetzen(314))
+        frm_main.bar_rhy.Maximum = Pause
+        frm_main.bar_rhy.Value = Pause
+
+        'Notencontrol für die Eingabe unter dem Kopfbereich einfügen
+        Notencontrol1 = New NotenControl
+        Notencontrol1.Location = New Point(12, frm_main.pnl_rhythmus_header.Location.Y + frm_main.pnl_rhythmus_header.Height - 1)
+        Notencontrol1.Width = frm_main.pnl_rhythmus_header.Width
+        Notencontrol1.Daten_Laden(Taktart, Tonart, Tongeschlecht, False, True)
+        frm_main.Controls.Add(Notencontrol1)
+
+        'Abspielen vorbereiten und starten: die erste Abspielung folgt nach einer Sekunde
+        Aktuelle_Abspielung = 0
+        Verbleibende_Zeit = 1
+        tmr_abspielen.Interval = 1000
+        Toub.Sound.Midi.MidiPlayer.CloseMidi()
+        frm_main.mnu_main.Enabled = False
+        rhy_Starten()
+    End Sub
+
     Public Sub Rhythmus_Überprüfen()
         tmr_abspielen.Enabled = False
         tmr_abspielen.Stop()
