@@ -601,6 +601,63 @@ Public Class NotenControl
     Private Sub NotenControl_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
     End Sub
 
+    ''' <summary>
+    ''' Keeps what lies under the mouse for Paint and NotenControl_MouseDown. The four bars lie two
+    ''' per system, each Taktgröße wide, from Abstand_Links + Vorzeichenplatz; the second system
+    ''' lies four gaps plus Systemzwischenraum lower, and a bar reaches half a Systemzwischenraum
+    ''' above and below its staff. The staff step counts as in Get_Noten_Pos (treble clef, middle
+    ''' line h') and gives Sel_Ton and Sel_Okt in the numbering of Get_ZwischenRaum_Nr.
+    ''' </summary>
+    Private Sub NotenControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Load runs only once the control is shown; until then Style is empty.
+        If Style.Notenlinienzwischenraum = 0 Then NotenControl_Load(Me, EventArgs.Empty)
+        Dim Systemhöhe As Integer = 4 * Style.Notenlinienzwischenraum + Style.Systemzwischenraum
+        Mausposition = e.Location
+        For j As Integer = 1 To 4
+            TaktX(j) = New Rectangle(Style.Abstand_Links + Style.Vorzeichenplatz + ((j - 1) Mod 2) * Style.Taktgröße, Style.Abstand_Oben + ((j - 1) \ 2) * Systemhöhe - Style.Systemzwischenraum \ 2, Style.Taktgröße, Systemhöhe)
+        Next
+        Sel_Sys = 1
+        If e.Y >= TaktX(3).Y Then Sel_Sys = 2
+        Dim Schritt As Integer = CInt((e.Y - Style.Abstand_Oben - (Sel_Sys - 1) * Systemhöhe - 2 * Style.Notenlinienzwischenraum) / (Style.Notenlinienzwischenraum / 2))
+        Sel_Ton = 7 - ((Schritt Mod 7) + 7) Mod 7
+        Sel_Okt = (7 - Sel_Ton - Schritt) \ 7
+        Snipp_In = New Point(e.X, Style.Abstand_Oben + (Sel_Sys - 1) * Systemhöhe + Get_Noten_Pos(Schritt))
+        lbl_note.Text = Get_Ton_Name(Sel_Ton, Sel_Okt, VZ)
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Left button only. In the bar under the mouse the notes of the current voice follow one
+    ''' another from the bar's left edge, each as wide as its share of Takt_Dauer (triplets two
+    ''' thirds of the plain value). A click on a note at its own pitch selects it for Delete_Note,
+    ''' tie and triplet; a click elsewhere on a note writes the chosen length, the pitch under the
+    ''' mouse and the toolbar accidental before it, and a click behind the last note appends.
+    ''' </summary>
+    Private Sub NotenControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        ' Works out the position afresh, so a click needs no mouse move before it.
+        NotenControl_MouseMove(sender, e)
+        For j As Integer = 1 To 4
+            If TaktX(j).Contains(e.Location) Then
+                Dim Beginn As Single = 0
+                Dim Stelle As Integer = TPos(j, Aktuelle_Stimme) + 1
+                For i As Integer = 1 To TPos(j, Aktuelle_Stimme)
+                    Dim Länge As Single = Get_Schläge_Note(TaktNoten(j, i, Aktuelle_Stimme).Dauer)
+                    If Länge = 0 Then Länge = Get_Schläge_Note(TaktNoten(j, i, Aktuelle_Stimme).Dauer - 2) * 2 / 3
+                    Beginn = Beginn + Länge
+                    If e.X < TaktX(j).X + Beginn * TaktX(j).Width / Takt_Dauer(j) Then Stelle = i : Exit For
+                Next
+                Selektierung = New Rectangle
+                If Stelle <= TPos(j, Aktuelle_Stimme) AndAlso TaktNoten(j, Stelle, Aktuelle_Stimme).Tonhöhe = Sel_Ton And TaktNoten(j, Stelle, Aktuelle_Stimme).Oktave = Sel_Okt Then
+                    Selektierung = New Rectangle(j, Stelle, 0, 0)
+                Else
+                    Add_Note(j, Stelle, Sel_Ton, Sel_Okt, VZ)
+                End If
+            End If
+        Next
+        Me.Refresh()
+    End Sub
+
     Public Sub Add_Note(ByVal TaktNr As Integer, ByVal Stelle As Integer, ByVal Tonnummer As Integer, ByVal OktavNr As Integer, ByVal Vorzeichen As Integer)
         ' The limit applies per bar and voice. A negative Maximale_Notenzahl turns it off.
         If TPos(TaktNr, Aktuelle_Stimme) = Maximale_Notenzahl And Maximale_Notenzahl >= 0 Then

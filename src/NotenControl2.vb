@@ -497,6 +497,69 @@ Public Class NotenControl2
     Private Sub NotenControl_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
 
     End Sub
+
+    ''' <summary>
+    ''' Keeps what lies under the mouse for Paint and NotenControl_MouseDown. The four bars lie two
+    ''' per system, each Taktgröße wide, from Abstand_Links + Vorzeichenplatz; the second system
+    ''' lies four gaps plus Systemzwischenraum lower, and a bar reaches half a Systemzwischenraum
+    ''' above and below its staff. The staff step counts as in Get_Noten_Pos (treble clef, middle
+    ''' line h') and gives Sel_Ton and Sel_Okt in the numbering of Get_ZwischenRaum_Nr.
+    ''' </summary>
+    Private Sub NotenControl_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Dim Loop1, Schritt, Systemhöhe As Integer
+
+        ' Load runs only once the control is shown; until then Style is empty.
+        If Style.Notenlinienzwischenraum = 0 Then NotenControl_Load(Me, EventArgs.Empty)
+        Systemhöhe = 4 * Style.Notenlinienzwischenraum + Style.Systemzwischenraum
+        Mausposition = e.Location
+        For Loop1 = 1 To 4
+            TaktX(Loop1) = New Rectangle(Style.Abstand_Links + Style.Vorzeichenplatz + ((Loop1 - 1) Mod 2) * Style.Taktgröße, Style.Abstand_Oben + ((Loop1 - 1) \ 2) * Systemhöhe - Style.Systemzwischenraum \ 2, Style.Taktgröße, Systemhöhe)
+        Next Loop1
+
+        Sel_Sys = 1
+        If e.Y >= TaktX(3).Y Then Sel_Sys = 2
+        Schritt = CInt((e.Y - Style.Abstand_Oben - (Sel_Sys - 1) * Systemhöhe - 2 * Style.Notenlinienzwischenraum) / (Style.Notenlinienzwischenraum / 2))
+        Sel_Ton = 7 - ((Schritt Mod 7) + 7) Mod 7
+        Sel_Okt = (7 - Sel_Ton - Schritt) \ 7
+        Snipp_In = New Point(e.X, Style.Abstand_Oben + (Sel_Sys - 1) * Systemhöhe + Get_Noten_Pos(Schritt))
+        lbl_note.Text = Get_Ton_Name(Sel_Ton, Sel_Okt, VZ)
+
+        Me.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Left button only. In the bar under the mouse the notes follow one another from the bar's left
+    ''' edge, each as wide as its sixteenths of a 4/4 bar, the meter Load sets. A click on a note at
+    ''' its own pitch selects it for Delete_Note, tie and triplet; a click elsewhere on a note writes
+    ''' the chosen length, the pitch under the mouse and the toolbar accidental before it, and a
+    ''' click behind the last note appends.
+    ''' </summary>
+    Private Sub NotenControl_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Dim Loop1, Loop2, Stelle, Beginn As Integer
+
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        ' Works out the position afresh, so a click needs no mouse move before it.
+        NotenControl_MouseMove(sender, e)
+        For Loop1 = 1 To 4
+            If TaktX(Loop1).Contains(e.Location) Then
+                Beginn = 0
+                Stelle = TPos(Loop1) + 1
+                For Loop2 = 1 To TPos(Loop1)
+                    Beginn += Get_Schläge_Note(TaktNoten(Loop1, Loop2).Dauer)
+                    If e.X < TaktX(Loop1).X + Beginn * TaktX(Loop1).Width / 16 Then Stelle = Loop2 : Exit For
+                Next Loop2
+
+                Selektierung = Nothing
+                If Stelle <= TPos(Loop1) AndAlso TaktNoten(Loop1, Stelle).Tonhöhe = Sel_Ton And TaktNoten(Loop1, Stelle).Oktave = Sel_Okt Then
+                    Selektierung = New Point(Loop1, Stelle)
+                Else
+                    Add_Note(Loop1, Stelle, Sel_Ton, Sel_Okt, VZ)
+                End If
+            End If
+        Next Loop1
+
+        Me.Refresh()
+    End Sub
     ''' <summary>
     ''' Example: Tonnummer 6, Vorzeichen 2, Oktave 0 gives "as'", and h with a flat becomes "b".
     ''' Oktave values other than 0 and 1 add no mark.
