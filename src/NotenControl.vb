@@ -828,13 +828,13 @@ Public Class NotenControl
     Private Sub btn_b_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_b.Click
         Me.btn_b.Checked = Not Me.btn_b.Checked
         Me.btn_kreuz.Checked = False
-        If Me.btn_b.Checked Then VZ = 2 Else : VZ = 0
+        If Me.btn_b.Checked Then VZ = 2 Else VZ = 0
     End Sub
 
     Private Sub btn_kreuz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_kreuz.Click
         Me.btn_b.Checked = False
         Me.btn_kreuz.Checked = Not Me.btn_kreuz.Checked
-        If Me.btn_kreuz.Checked Then VZ = 1 Else : VZ = 0
+        If Me.btn_kreuz.Checked Then VZ = 1 Else VZ = 0
     End Sub
 
     Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
