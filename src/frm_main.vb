@@ -285,7 +285,11 @@ Public Class frm_main
     End Sub
 
     Private Sub NotenpapierToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NotenpapierToolStripMenuItem.Click
-        frm_druck_notenpapier.ShowDialog()
+        If Drucker_Installiert() = True Then
+            frm_druck_notenpapier.ShowDialog()
+        Else
+            MsgBox(Übersetzen(525), MsgBoxStyle.Information)
+        End If
     End Sub
 
     Private Sub HilfeAnzeigenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HilfeAnzeigenToolStripMenuItem.Click, btn_Hilfe.Click
@@ -343,7 +347,11 @@ Public Class frm_main
     End Sub
 
     Private Sub btn_statistik_drucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_statistik_drucken.Click
-        Statistik_Drucken()
+        If Drucker_Installiert() = True Then
+            Statistik_Drucken()
+        Else
+            MsgBox(Übersetzen(525), MsgBoxStyle.Information)
+        End If
     End Sub
 
     Private Sub btn_statistik_schließen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_statistik_schließen.Click
