@@ -15,6 +15,11 @@ Module md_generalbass
 
     End Sub
 
+    Public Sub Generalbass_Zurücksetzen()
+        frm_main.Controls.Remove(TonsatzControl)
+        TonsatzControl = Nothing
+    End Sub
+
     Public Sub Generalbass_Vorbereiten()
 
         TonsatzControl = New ctl_tonsatz

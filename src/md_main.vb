@@ -88,6 +88,10 @@ Module md_main
         frm_main.pnl_ts_header.Location = New Point(1200, frm_main.pnl_ts_header.Location.Y)
         frm_main.pnl_ts_header.Visible = False
         ts_zurücksetzen()
+        ' Generalbass
+        frm_main.pnl_gb_header.Location = New Point(1200, frm_main.pnl_gb_header.Location.Y)
+        frm_main.pnl_gb_header.Visible = False
+        Generalbass_Zurücksetzen()
         'Funktionen
         frm_main.pnl_fkt_eingabe.Location = New Point(1200, frm_main.pnl_fkt_eingabe.Location.Y)
         frm_main.pnl_fkt_header.Location = New Point(1200, frm_main.pnl_fkt_header.Location.Y)
