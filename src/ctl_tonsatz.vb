@@ -1121,6 +1121,269 @@ Public Class ctl_tonsatz
     ''' </summary>
     Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
     End Sub
+
+    ''' <summary>
+    ''' Draws the sheet into _backBuffer, which the print pages copy, and puts it on screen. The
+    ''' layout is the one NotenControl_MouseMove reads: positions are columns 2 × Taktgröße /
+    ''' Anzahl_Noten wide from Abstand_Links + Vorzeichenplatz, row 1 is the staff at Abstand_Oben,
+    ''' row 3 lies Systemhöhe lower when the control is tall enough, and the function line lies
+    ''' below row 3 when there is room for it. Clefs are their letters and accidentals and notes are
+    ''' shapes, so nothing depends on the music font being installed.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+
+        ' Until Vorbereiten has set the layout in Style there is nothing to draw.
+        If Me.ClientSize.Width < 1 Or Me.ClientSize.Height < 1 Or Style.Notenlinienzwischenraum < 1 Then Exit Sub
+        ' The buffer follows the client size; its Graphics is kept in Grf_Tonsatz.
+        If _backBuffer Is Nothing OrElse _backBuffer.Size <> Me.ClientSize Then
+            If Grf_Tonsatz IsNot Nothing Then Grf_Tonsatz.Dispose()
+            If _backBuffer IsNot Nothing Then _backBuffer.Dispose()
+            _backBuffer = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
+            Grf_Tonsatz = Graphics.FromImage(_backBuffer)
+            Grf_Tonsatz.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        End If
+
+        Dim g As Graphics = Grf_Tonsatz
+        Dim Zwischenraum As Integer = Style.Notenlinienzwischenraum
+        Dim Links As Integer = Style.Abstand_Links + Style.Vorzeichenplatz
+        Dim Rechts As Integer = Links + 2 * Style.Taktgröße
+        Dim Breite As Double = 2 * Style.Taktgröße / Math.Max(Anzahl_Noten, 1)
+        ' Note heads sit near the left of their column, where ts_symbol_locations points.
+        Dim Kopf_Versatz As Double = Math.Min(Breite / 2, 25) - 6
+        Dim Systemhöhe As Integer = 4 * Zwischenraum + Style.Systemzwischenraum
+        Dim Funktion_Oben As Integer = CInt(Style.Abstand_Oben + 2 * Systemhöhe - Style.Systemzwischenraum / 2)
+        Dim Linienstift As New Pen(Style.Linienfarbe, Style.Liniendicke)
+        Dim Schlüsselfont As New Font("Times New Roman", 2.6F * Zwischenraum, FontStyle.Bold, GraphicsUnit.Pixel)
+        Dim Taktfont As New Font("Times New Roman", 2.2F * Zwischenraum, FontStyle.Bold, GraphicsUnit.Pixel)
+        Dim Mitte As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+        Dim Kreuzfolge() As Integer = {4, 1, 5, 2, 6, 3, 7}
+        Dim Bfolge() As Integer = {7, 3, 6, 2, 5, 1, 4}
+        ' Per clef 0 to 3: the line of its letter and the shift of the key signature's highest
+        ' place from the treble's (-5 for sharps, -3 for flats).
+        Dim Schlüssellinie() As Integer = {2, 0, -2, -2}
+        Dim Kreuzversatz() As Integer = {0, 1, 1, 2}
+        Dim Bversatz() As Integer = {0, 1, -1, 2}
+
+        g.Clear(Me.BackColor)
+
+        ' Row 3 shows under the same condition NotenControl_MouseMove uses.
+        Dim Letzte_Zeile As Integer = 1
+        If Me.Height > Style.Abstand_Oben + Systemhöhe + 4 * Zwischenraum Then Letzte_Zeile = 3
+
+        For Zeile As Integer = 1 To Letzte_Zeile Step 2
+            Dim Oben As Integer = Style.Abstand_Oben + (Zeile \ 3) * Systemhöhe
+            Dim Zeilenschlüssel As Integer = Schlüssel
+            Dim Zeilentonart As Integer = Tonart_i
+            Dim Zeilen_VZ() As Byte = VZ1
+            If Zeile = 3 Then
+                Zeilenschlüssel = Schlüssel2
+                Zeilentonart = Tonart_i2
+                Zeilen_VZ = VZ2
+            End If
+            Dim Verschiebung As Integer = 0
+            If Zeilenschlüssel = 1 Then Verschiebung = 6
+            If Zeilenschlüssel = 2 Then Verschiebung = 8
+            If Zeilenschlüssel = 3 Then Verschiebung = 12
+
+            For Linie As Integer = 0 To 4
+                g.DrawLine(Linienstift, Style.Abstand_Links, Oben + Linie * Zwischenraum, Rechts, Oben + Linie * Zwischenraum)
+            Next
+            g.DrawLine(Linienstift, Style.Abstand_Links, Oben, Style.Abstand_Links, Oben + 4 * Zwischenraum)
+            g.DrawString(Mid("GCCF", Zeilenschlüssel + 1, 1), Schlüsselfont, Style.Notenfarbe, Style.Abstand_Links + 17, Oben + Get_Noten_Pos(Schlüssellinie(Zeilenschlüssel)), Mitte)
+
+            For a As Integer = 0 To Math.Min(Math.Abs(Zeilentonart), 7) - 1
+                Dim Stufe, Oberste As Integer
+                If Zeilentonart > 0 Then
+                    Stufe = Kreuzfolge(a)
+                    Oberste = -5 + Kreuzversatz(Zeilenschlüssel)
+                Else
+                    Stufe = Bfolge(a)
+                    Oberste = -3 + Bversatz(Zeilenschlüssel)
+                End If
+                ' The step goes to the one of the seven places from Oberste down that it names.
+                Dim Platz As Integer = Oberste + ((7 - Stufe - Verschiebung - Oberste) Mod 7 + 7) Mod 7
+                Zeichne_Vorzeichen(g, Style.Notenfarbe, IIf(Zeilentonart > 0, 1, 2), Style.Abstand_Links + 35 + 9 * a, Oben + Get_Noten_Pos(Platz))
+            Next
+
+            If IsNumeric(Takt) AndAlso Len(Takt) >= 2 Then
+                g.DrawString(Mid(Takt, 1, Len(Takt) - 1), Taktfont, Style.Notenfarbe, Links - 12, Oben + Zwischenraum, Mitte)
+                g.DrawString(Mid(Takt, Len(Takt)), Taktfont, Style.Notenfarbe, Links - 12, Oben + 3 * Zwischenraum, Mitte)
+            End If
+
+            For a As Integer = 1 To Anzahl_Noten
+                If Taktstrich(a) = True Then g.DrawLine(Linienstift, CInt(Links + Breite * a), Oben, CInt(Links + Breite * a), Oben + 4 * Zwischenraum)
+            Next
+
+            For a As Integer = 1 To Anzahl_Noten
+                ' Accidentals hold up to the next barline; each bar starts from the key.
+                If a = 1 OrElse Taktstrich(a - 1) = True Then
+                    For s As Integer = 1 To 7
+                        VZ_takt(Zeile, s) = Zeilen_VZ(s)
+                    Next
+                End If
+                Dim Kopf_X As Integer = CInt(Links + Breite * (a - 1) + Kopf_Versatz)
+                ' All stems at a position point one way: up when its notes lie low on average.
+                Dim Summe As Integer = 0
+                For Stimme As Integer = 1 To 5
+                    If TaktNoten(Zeile, a, Stimme).Belegt = True Then Summe += Get_ZwischenRaum_Nr(TaktNoten(Zeile, a, Stimme).Oktave, TaktNoten(Zeile, a, Stimme).Tonhöhe) - Verschiebung
+                Next
+                For Stimme As Integer = 1 To 5
+                    Dim Note As Noten_Info = TaktNoten(Zeile, a, Stimme)
+                    If Note.Belegt = True And Note.Unsichtbar = False Then
+                        Dim Platz As Integer = Get_ZwischenRaum_Nr(Note.Oktave, Note.Tonhöhe) - Verschiebung
+                        Dim Farbe As Brush = Note.Farbe
+                        If Farbe Is Nothing Then Farbe = Style.Notenfarbe
+                        If Selektierung.X = Zeile And Selektierung.Y = a And Selektierung.Width = Stimme Then Farbe = Style.Ausgewählt_Color
+                        Zeichne_Hilfslinien(g, Linienstift, Kopf_X, Oben, Platz)
+                        If Note.Vorzeichen <> VZ_takt(Zeile, Note.Tonhöhe) Then
+                            Zeichne_Vorzeichen(g, Farbe, Note.Vorzeichen, Kopf_X - 11, Oben + Get_Noten_Pos(Platz))
+                            VZ_takt(Zeile, Note.Tonhöhe) = Note.Vorzeichen
+                        End If
+                        TaktNoten(Zeile, a, Stimme).Bereich = Zeichne_Note(g, Farbe, Note.Dauer, Kopf_X, Oben + Get_Noten_Pos(Platz), Platz, Summe >= 0)
+                    End If
+                Next
+            Next
+        Next
+
+        ' The note the mouse would write, where the active voice may be written.
+        If Notenbereich_Ausgewählt = True And Editierbar_i = True AndAlso Edit_Stimme > 0 AndAlso Stimme_Editierbar(Edit_Stimme) = True Then
+            Dim Kopf_X As Integer = CInt(Snipp_In.X + Kopf_Versatz)
+            Zeichne_Hilfslinien(g, Pens.LightSteelBlue, Kopf_X, Style.Abstand_Oben + (Sel_Sys \ 3) * Systemhöhe, Maus_Ton_Pos)
+            g.FillEllipse(New SolidBrush(Color.FromArgb(110, Color.Blue)), Kopf_X, Snipp_In.Y - 4, 12, 9)
+        End If
+
+        ' Function line: the function, its additions stacked to its right (the figures alone when
+        ' there is no function, as for Generalbass) and the bass tone below it.
+        If Me.Height >= Funktion_Oben + 30 And Funktionen IsNot Nothing Then
+            Dim Funktionsfont As New Font("Arial", 12, FontStyle.Bold)
+            Dim Zusatzfont As New Font("Arial", 8)
+            For a As Integer = 1 To Math.Min(Anzahl_Noten, Funktionen.Length - 1)
+                Dim X As Integer = CInt(Links + Breite * (a - 1) + Kopf_Versatz) - 2
+                Dim Breite_Funktion As Single = 0
+                If Funktionen(a).Funktion <> "" Then
+                    g.DrawString(Funktionen(a).Funktion, Funktionsfont, Style.Notenfarbe, X, Funktion_Oben + 6)
+                    Breite_Funktion = g.MeasureString(Funktionen(a).Funktion, Funktionsfont).Width - 3
+                End If
+                If Funktionen(a).Zusatz IsNot Nothing Then
+                    For z As Integer = 0 To Funktionen(a).Zusatz.Length - 1
+                        g.DrawString(Trim(Funktionen(a).Zusatz(z)), Zusatzfont, Style.Notenfarbe, X + Breite_Funktion, Funktion_Oben + 2 + 9 * z)
+                    Next
+                End If
+                g.DrawString(Funktionen(a).Basston & "", Zusatzfont, Style.Notenfarbe, X + 2, Funktion_Oben + 25)
+
+                ' Editor mode: the box a click opens frm_ts_fkt for, framed under the mouse.
+                If Funktion_Editier_Bereich IsNot Nothing AndAlso a < Funktion_Editier_Bereich.Length Then
+                    Funktion_Editier_Bereich(a) = New Rectangle(CInt(Links + Breite * (a - 1)), Funktion_Oben, CInt(Breite), 40)
+                    If Sel_Note = a And Notenbereich_Ausgewählt = False Then
+                        g.DrawRectangle(Pens.LightGray, Funktion_Editier_Bereich(a))
+                        g.DrawImage(Icon_Bearbeiten, Funktion_Editier_Bereich(a).Right - 18, Funktion_Oben + 2)
+                    End If
+                End If
+            Next
+        End If
+
+        ' Positions with errors get a mark above row 1; under the mouse it lists their texts,
+        ' each entry being "icon|text".
+        If ts_fehlerliste IsNot Nothing Then
+            For a As Integer = 1 To Math.Min(Anzahl_Noten, ts_fehlerliste.Length - 1)
+                If ts_fehlerliste(a).Fehler = True Then
+                    Dim Marke As New Rectangle(CInt(Links + Breite * (a - 1) + Kopf_Versatz) - 2, Style.Abstand_Oben - 30, 16, 16)
+                    g.FillEllipse(Brushes.Red, Marke)
+                    g.DrawString("!", New Font("Arial", 9, FontStyle.Bold), Brushes.White, Marke, Mitte)
+                    g.DrawImage(Icon_Achtung, Marke.Location)
+                    If Marke.Contains(Mausposition) AndAlso ts_fehlerliste(a).Beschreibung IsNot Nothing AndAlso ts_fehlerliste(a).Beschreibung.Count > 0 Then
+                        Dim Text As String = ""
+                        For Each Eintrag As String In ts_fehlerliste(a).Beschreibung
+                            Text &= Mid(Eintrag, InStr(Eintrag, "|") + 1) & vbCrLf
+                        Next
+                        Dim Größe As SizeF = g.MeasureString(Text, Me.Font)
+                        Dim Kasten As New RectangleF(Math.Min(Marke.X, Me.ClientSize.Width - Größe.Width - 8), Marke.Bottom + 2, Größe.Width + 6, Größe.Height)
+                        g.FillRectangle(Brushes.LightYellow, Kasten)
+                        g.DrawRectangle(Pens.Gray, Kasten.X, Kasten.Y, Kasten.Width, Kasten.Height)
+                        g.DrawString(Text, Me.Font, Brushes.Black, Kasten.X + 3, Kasten.Y + 2)
+                    End If
+                End If
+            Next
+        End If
+
+        e.Graphics.DrawImageUnscaled(_backBuffer, 0, 0)
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws a note head with its left edge at X and its middle at Y, with the stem, flags and
+    ''' dot of its duration code (as in Get_Schläge_Note), and returns the head's area. Codes 1 to
+    ''' 3 get an open head and 1 no stem; 8 and 9 get one flag, 16 two; 3, 5 and 9 a dot, which
+    ''' moves into the space above when the note sits on a line (even Platz).
+    ''' </summary>
+    Private Function Zeichne_Note(ByVal g As Graphics, ByVal Farbe As Brush, ByVal Dauer As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Platz As Integer, ByVal Hals_Oben As Boolean) As Rectangle
+        Dim Kopf As New Rectangle(X, Y - 4, 12, 9)
+        Dim Stift As New Pen(Farbe, 1.5F)
+
+        If Dauer >= 1 And Dauer <= 3 Then
+            g.DrawEllipse(New Pen(Farbe, 2), Kopf)
+        Else
+            g.FillEllipse(Farbe, Kopf)
+        End If
+
+        If Dauer <> 1 Then
+            Dim Hals_X As Integer = X + 1
+            Dim Ende As Integer = Y + 32
+            If Hals_Oben = True Then
+                Hals_X = X + 11
+                Ende = Y - 32
+            End If
+            g.DrawLine(Stift, Hals_X, Y, Hals_X, Ende)
+            Dim Fähnchen As Integer = 0
+            If Dauer = 8 Or Dauer = 9 Then Fähnchen = 1
+            If Dauer = 16 Then Fähnchen = 2
+            For f As Integer = 0 To Fähnchen - 1
+                Dim Start As Integer = Ende + 7 * f * Math.Sign(Y - Ende)
+                g.DrawLine(Stift, Hals_X, Start, Hals_X + 8, Start + 12 * Math.Sign(Y - Ende))
+            Next
+        End If
+
+        If Dauer = 3 Or Dauer = 5 Or Dauer = 9 Then
+            Dim Punkt_Y As Integer = Y - 2
+            If Platz Mod 2 = 0 Then Punkt_Y -= 5
+            g.FillEllipse(Farbe, X + 15, Punkt_Y, 4, 4)
+        End If
+
+        Return Kopf
+    End Function
+
+    ''' <summary>
+    ''' Draws an accidental about 8 pixels wide from X, centred on Y: 1 sharp, 2 flat, 0 natural.
+    ''' </summary>
+    Private Sub Zeichne_Vorzeichen(ByVal g As Graphics, ByVal Farbe As Brush, ByVal Art As Integer, ByVal X As Integer, ByVal Y As Integer)
+        Dim Stift As New Pen(Farbe, 1)
+        Dim Balken As New Pen(Farbe, 2)
+        If Art = 1 Then
+            g.DrawLine(Stift, X + 2, Y - 8, X + 2, Y + 9)
+            g.DrawLine(Stift, X + 6, Y - 9, X + 6, Y + 8)
+            g.DrawLine(Balken, X, Y - 2, X + 8, Y - 4)
+            g.DrawLine(Balken, X, Y + 4, X + 8, Y + 2)
+        ElseIf Art = 2 Then
+            g.DrawLine(Stift, X + 1, Y - 11, X + 1, Y + 5)
+            g.DrawBezier(Balken, X + 1, Y + 5, X + 10, Y, X + 8, Y - 6, X + 1, Y - 1)
+        Else
+            g.DrawLine(Stift, X + 1, Y - 9, X + 1, Y + 4)
+            g.DrawLine(Stift, X + 7, Y - 4, X + 7, Y + 9)
+            g.DrawLine(Balken, X + 1, Y - 3, X + 7, Y - 5)
+            g.DrawLine(Balken, X + 1, Y + 5, X + 7, Y + 3)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the ledger lines a note at staff place Platz (as in Get_Noten_Pos) needs: every even
+    ''' place from 6 outwards, above or below the staff that starts at Oben.
+    ''' </summary>
+    Private Sub Zeichne_Hilfslinien(ByVal g As Graphics, ByVal Stift As Pen, ByVal X As Integer, ByVal Oben As Integer, ByVal Platz As Integer)
+        For h As Integer = 6 To Math.Abs(Platz) Step 2
+            Dim Y As Integer = Oben + Get_Noten_Pos(h * Math.Sign(Platz))
+            g.DrawLine(Stift, X - 4, Y, X + 16, Y)
+        Next
+    End Sub
     
     ''' <summary>
     ''' Staff step count for a note: 7 minus the step, minus 7 per octave, so higher notes get
