@@ -361,6 +361,140 @@ Public Class NotenControl
     Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
     End Sub
 
+    ''' <summary>
+    ''' Draws everything into _backBuffer, sized to the client area, and copies it to the screen; the
+    ''' print page reads the same buffer. Plain shapes only, so nothing needs the font "Bach". The
+    ''' layout is that of NotenControl_MouseMove: a note starts at its bar's left edge plus its share
+    ''' of Takt_Dauer (triplets two thirds), its head 10 px further right, and its height is
+    ''' Get_Noten_Pos(Get_ZwischenRaum_Nr) below the system's top line. Voice 1 of two stems up,
+    ''' voice 2 down, a single voice 1 by pitch.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        If Style.Notenlinienzwischenraum = 0 Then NotenControl_Load(Me, EventArgs.Empty)
+        Dim Systemhöhe As Integer = 4 * Style.Notenlinienzwischenraum + Style.Systemzwischenraum
+        Dim Kreuz_Schritte() As Integer = {-4, -1, -5, -2, 1, -3, 0}
+        Dim B_Schritte() As Integer = {0, -3, 1, -2, 2, -1, 3}
+        Dim Schrift As New Font("Arial", 18, FontStyle.Bold, GraphicsUnit.Pixel)
+        Dim Triolen_Schrift As New Font("Arial", 11, FontStyle.Italic, GraphicsUnit.Pixel)
+        Dim Stift As New Pen(Style.Linienfarbe, Style.Liniendicke)
+        If _backBuffer Is Nothing OrElse _backBuffer.Size <> Me.ClientSize Then _backBuffer = New Bitmap(Math.Max(Me.ClientSize.Width, 1), Math.Max(Me.ClientSize.Height, 1))
+        Dim g As Graphics = Graphics.FromImage(_backBuffer)
+        g.SmoothingMode = SmoothingMode.AntiAlias
+        g.Clear(Color.White)
+        For j As Integer = 1 To 4
+            TaktX(j) = New Rectangle(Style.Abstand_Links + Style.Vorzeichenplatz + ((j - 1) Mod 2) * Style.Taktgröße, Style.Abstand_Oben + ((j - 1) \ 2) * Systemhöhe - Style.Systemzwischenraum \ 2, Style.Taktgröße, Systemhöhe)
+        Next
+        ' Systems: five lines, bar lines, treble clef curling round the g' line, key signature and,
+        ' in the first system only, the time signature. The second system ends with a final bar.
+        For s As Integer = 0 To 1
+            Dim Oben As Integer = Style.Abstand_Oben + s * Systemhöhe
+            Dim Unten As Integer = Oben + 4 * Style.Notenlinienzwischenraum
+            For l As Integer = 0 To 4
+                g.DrawLine(Stift, Style.Abstand_Links, Oben + l * Style.Notenlinienzwischenraum, TaktX(2).Right, Oben + l * Style.Notenlinienzwischenraum)
+            Next
+            g.DrawLine(Stift, Style.Abstand_Links, Oben, Style.Abstand_Links, Unten)
+            g.DrawLine(Stift, TaktX(1).Right, Oben, TaktX(1).Right, Unten)
+            g.DrawLine(Stift, TaktX(2).Right, Oben, TaktX(2).Right, Unten)
+            If s = 1 Then g.FillRectangle(Brushes.Black, TaktX(2).Right - 3, Oben, 4, Unten - Oben) : g.DrawLine(Stift, TaktX(2).Right - 7, Oben, TaktX(2).Right - 7, Unten)
+            Dim x As Integer = Style.Abstand_Links + 8
+            g.DrawCurve(New Pen(Color.Black, 2), New Point() {New Point(x + 12, Oben + 30), New Point(x + 8, Oben + 26), New Point(x + 13, Oben + 21), New Point(x + 19, Oben + 29), New Point(x + 12, Oben + 37), New Point(x + 3, Oben + 30), New Point(x + 7, Oben + 17), New Point(x + 16, Oben + 3), New Point(x + 14, Oben - 8), New Point(x + 9, Oben + 2), New Point(x + 12, Oben + 22), New Point(x + 14, Oben + 46), New Point(x + 9, Oben + 51), New Point(x + 5, Oben + 46)})
+            For k As Integer = 1 To Math.Min(Math.Abs(Tonart_i), 7)
+                If Tonart_i > 0 Then Vorzeichen_Zeichnen(g, New Pen(Color.Black, 1.5F), 1, x + 30 + k * 8, Oben + Get_Noten_Pos(Kreuz_Schritte(k - 1)))
+                If Tonart_i < 0 Then Vorzeichen_Zeichnen(g, New Pen(Color.Black, 1.5F), 2, x + 30 + k * 8, Oben + Get_Noten_Pos(B_Schritte(k - 1)))
+            Next
+            If s = 0 And Len(Takt) = 2 Then
+                g.DrawString(Takt.Substring(0, 1), Schrift, Brushes.Black, TaktX(1).X - 18, Oben - 1)
+                g.DrawString(Takt.Substring(1, 1), Schrift, Brushes.Black, TaktX(1).X - 18, Oben + 2 * Style.Notenlinienzwischenraum - 1)
+            End If
+        Next
+        ' Notes. VZ_takt holds the accidental each letter has so far in the bar, starting from the
+        ' key, so an accidental is drawn only where the note departs from it (0 draws a natural).
+        For j As Integer = 1 To 4
+            Dim Oben As Integer = Style.Abstand_Oben + ((j - 1) \ 2) * Systemhöhe
+            For stm As Integer = 1 To 2
+                Dim Beginn As Single = 0
+                For k As Integer = 1 To 7
+                    VZ_takt(j, k) = VZ_Gesamt(k)
+                Next
+                For i As Integer = 1 To TPos(j, stm)
+                    Dim Note As Noten_Info = TaktNoten(j, i, stm)
+                    Dim Länge As Single = Get_Schläge_Note(Note.Dauer)
+                    If Länge = 0 Then Länge = Get_Schläge_Note(Note.Dauer - 2) * 2 / 3
+                    Dim x As Integer = CInt(TaktX(j).X + Beginn * TaktX(j).Width / Takt_Dauer(j)) + 10
+                    Beginn = Beginn + Länge
+                    Dim Schritt As Integer = Get_ZwischenRaum_Nr(Note.Oktave, Note.Tonhöhe)
+                    Dim y As Integer = Oben + Get_Noten_Pos(Schritt)
+                    TaktNoten(j, i, stm).Bereich = New Rectangle(x, y - 4, 11, 8)
+                    If Note.Unsichtbar Then Continue For
+                    Dim Farbe As Brush = Note.Farbe
+                    If Farbe Is Nothing Then Farbe = Style.Notenfarbe
+                    If Selektierung.X = j And Selektierung.Y = i And stm = Aktuelle_Stimme Then Farbe = Style.Ausgewählt_Color
+                    Dim Notenstift As New Pen(Farbe, 1.5F)
+                    ' Richtung -1 is a stem up (on the right of the head), 1 a stem down (on the left).
+                    Dim Richtung As Integer = 1
+                    If stm = 1 And (Zweistimmig Or Schritt > 0) Then Richtung = -1
+                    For l As Integer = 6 To Math.Abs(Schritt) Step 2
+                        g.DrawLine(Stift, x - 4, Oben + Get_Noten_Pos(l * Math.Sign(Schritt)), x + 15, Oben + Get_Noten_Pos(l * Math.Sign(Schritt)))
+                    Next
+                    If Note.Vorzeichen <> VZ_takt(j, Note.Tonhöhe) Then
+                        Vorzeichen_Zeichnen(g, Notenstift, Note.Vorzeichen, x - 8, y)
+                        VZ_takt(j, Note.Tonhöhe) = Note.Vorzeichen
+                    End If
+                    If Note.Dauer <= 3 Then
+                        g.DrawEllipse(Notenstift, x, y - 4, 11, 8)
+                    Else
+                        g.FillEllipse(Farbe, x, y - 4, 11, 8)
+                    End If
+                    If Note.Dauer <> 1 Then
+                        Dim sx As Integer = x + 5 - 5 * Richtung
+                        Dim sy As Integer = y + 30 * Richtung
+                        g.DrawLine(Notenstift, sx, y, sx, sy)
+                        If Note.Dauer >= 8 Then g.DrawLine(Notenstift, sx, sy, sx + 7, sy - 10 * Richtung)
+                        If Note.Dauer >= 16 Then g.DrawLine(Notenstift, sx, sy - 6 * Richtung, sx + 7, sy - 16 * Richtung)
+                    End If
+                    If Note.Dauer = 3 Or Note.Dauer = 5 Or Note.Dauer = 9 Then g.FillEllipse(Farbe, x + 14, y - 2 - 4 * (1 - Math.Abs(Schritt Mod 2)), 4, 4)
+                    ' A tie reaches the next note of the voice, from the last note to the bar's end.
+                    If Note.Haltebogen Then
+                        Dim x2 As Integer = TaktX(j).Right - 2
+                        If i < TPos(j, stm) Then x2 = CInt(TaktX(j).X + Beginn * TaktX(j).Width / Takt_Dauer(j)) + 10
+                        g.DrawArc(Notenstift, x + 6, y - 4 - 6 * Richtung, Math.Max(x2 - x, 4), 8, 90 + 90 * Richtung, 180)
+                    End If
+                    ' The first note of a triplet carries the flag; the 3 stands over the middle of
+                    ' the group, beyond the stems.
+                    If Note.Triole Then g.DrawString("3", Triolen_Schrift, Farbe, x + Länge * TaktX(j).Width / Takt_Dauer(j) + 2, y + 38 * Richtung - 6)
+                Next
+            Next
+        Next
+        ' The pitch under the mouse, where a click would write.
+        For j As Integer = 1 To 4
+            If TaktX(j).Contains(Mausposition) Then g.DrawEllipse(Pens.Gray, Snipp_In.X - 5, Snipp_In.Y - 4, 11, 8)
+        Next
+        g.Dispose()
+        e.Graphics.DrawImage(_backBuffer, 0, 0)
+        MyBase.OnPaint(e)
+    End Sub
+
+    ''' <summary>
+    ''' Art uses the Vorzeichen codes: 1 sharp, 2 flat, 0 natural; x is the sign's middle, y the
+    ''' note's height.
+    ''' </summary>
+    Private Sub Vorzeichen_Zeichnen(ByVal g As Graphics, ByVal Stift As Pen, ByVal Art As Integer, ByVal x As Integer, ByVal y As Integer)
+        If Art = 1 Then
+            g.DrawLine(Stift, x - 2, y - 8, x - 2, y + 8)
+            g.DrawLine(Stift, x + 2, y - 9, x + 2, y + 7)
+            g.DrawLine(Stift, x - 5, y - 2, x + 5, y - 4)
+            g.DrawLine(Stift, x - 5, y + 4, x + 5, y + 2)
+        ElseIf Art = 2 Then
+            g.DrawLine(Stift, x - 3, y - 12, x - 3, y + 4)
+            g.DrawBezier(Stift, x - 3, y - 1, x + 6, y - 6, x + 5, y + 1, x - 3, y + 4)
+        Else
+            g.DrawLine(Stift, x - 3, y - 8, x - 3, y + 4)
+            g.DrawLine(Stift, x + 3, y - 4, x + 3, y + 8)
+            g.DrawLine(Stift, x - 3, y - 2, x + 3, y - 4)
+            g.DrawLine(Stift, x - 3, y + 4, x + 3, y + 2)
+        End If
+    End Sub
+
 #End Region
 
 #Region "Sub Functions"

@@ -400,6 +400,144 @@ Public Class NotenControl2
     End Sub
 
     ''' <summary>
+    ''' Draws everything into _backBuffer, sized to the client area, and copies it to the screen; the
+    ''' print page reads the same buffer. Plain shapes only, so nothing needs the font "Bach". The
+    ''' layout is that of NotenControl_MouseMove: a note starts at its bar's left edge plus its
+    ''' sixteenths of a 4/4 bar, its head 10 px further right, and its height is
+    ''' Get_Noten_Pos(Get_ZwischenRaum_Nr) below the system's top line.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        Dim Loop1, Loop2, Loop3, Systemhöhe, Oben, Unten, x, y, Schritt, Richtung, Beginn, Hals_X, Hals_Y As Integer
+        Dim Kreuz_Schritte() As Integer = {-4, -1, -5, -2, 1, -3, 0}
+        Dim B_Schritte() As Integer = {0, -3, 1, -2, 2, -1, 3}
+        Dim Schrift As New Font("Arial", 18, FontStyle.Bold, GraphicsUnit.Pixel)
+        Dim Triolen_Schrift As New Font("Arial", 11, FontStyle.Italic, GraphicsUnit.Pixel)
+        Dim Note As Noten_Info
+        Dim Farbe As Brush
+        Dim Notenstift As Pen
+
+        If Style.Notenlinienzwischenraum = 0 Then NotenControl_Load(Me, EventArgs.Empty)
+        Systemhöhe = 4 * Style.Notenlinienzwischenraum + Style.Systemzwischenraum
+        Dim Stift As New Pen(Style.Linienfarbe, Style.Liniendicke)
+        If _backBuffer Is Nothing OrElse _backBuffer.Size <> ClientSize Then _backBuffer = New Bitmap(Math.Max(ClientSize.Width, 1), Math.Max(ClientSize.Height, 1))
+        Dim grf As Graphics = Graphics.FromImage(_backBuffer)
+        grf.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        grf.Clear(Color.White)
+        For Loop1 = 1 To 4
+            TaktX(Loop1) = New Rectangle(Style.Abstand_Links + Style.Vorzeichenplatz + ((Loop1 - 1) Mod 2) * Style.Taktgröße, Style.Abstand_Oben + ((Loop1 - 1) \ 2) * Systemhöhe - Style.Systemzwischenraum \ 2, Style.Taktgröße, Systemhöhe)
+        Next Loop1
+
+        'Systeme: fünf Linien, Taktstriche, Violinschlüssel um die g'-Linie, Vorzeichen und im ersten
+        'System die Taktart; das zweite System endet mit einem Schlussstrich.
+        For Loop1 = 0 To 1
+            Oben = Style.Abstand_Oben + Loop1 * Systemhöhe
+            Unten = Oben + 4 * Style.Notenlinienzwischenraum
+            For Loop2 = 0 To 4
+                grf.DrawLine(Stift, Style.Abstand_Links, Oben + Loop2 * Style.Notenlinienzwischenraum, TaktX(2).Right, Oben + Loop2 * Style.Notenlinienzwischenraum)
+            Next Loop2
+            grf.DrawLine(Stift, Style.Abstand_Links, Oben, Style.Abstand_Links, Unten)
+            grf.DrawLine(Stift, TaktX(1).Right, Oben, TaktX(1).Right, Unten)
+            grf.DrawLine(Stift, TaktX(2).Right, Oben, TaktX(2).Right, Unten)
+            If Loop1 = 1 Then grf.FillRectangle(Brushes.Black, TaktX(2).Right - 3, Oben, 4, Unten - Oben) : grf.DrawLine(Stift, TaktX(2).Right - 7, Oben, TaktX(2).Right - 7, Unten)
+            x = Style.Abstand_Links + 8
+            grf.DrawCurve(New Pen(Color.Black, 2), New Point() {New Point(x + 12, Oben + 30), New Point(x + 8, Oben + 26), New Point(x + 13, Oben + 21), New Point(x + 19, Oben + 29), New Point(x + 12, Oben + 37), New Point(x + 3, Oben + 30), New Point(x + 7, Oben + 17), New Point(x + 16, Oben + 3), New Point(x + 14, Oben - 8), New Point(x + 9, Oben + 2), New Point(x + 12, Oben + 22), New Point(x + 14, Oben + 46), New Point(x + 9, Oben + 51), New Point(x + 5, Oben + 46)})
+            For Loop2 = 1 To Math.Min(Math.Abs(Tonart_i), 7)
+                If Tonart_i > 0 Then Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 1, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(Kreuz_Schritte(Loop2 - 1)))
+                If Tonart_i < 0 Then Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 2, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(B_Schritte(Loop2 - 1)))
+            Next Loop2
+            If Loop1 = 0 And Len(Takt) = 2 Then
+                grf.DrawString(Takt.Substring(0, 1), Schrift, Brushes.Black, TaktX(1).X - 18, Oben - 1)
+                grf.DrawString(Takt.Substring(1, 1), Schrift, Brushes.Black, TaktX(1).X - 18, Oben + 2 * Style.Notenlinienzwischenraum - 1)
+            End If
+        Next Loop1
+
+        'Noten: VZ_takt hält das Vorzeichen jedes Stammtons im Takt, beginnend mit der Tonart; ein
+        'Vorzeichen wird nur gezeichnet, wo die Note davon abweicht (0 zeichnet ein Auflösungszeichen).
+        For Loop1 = 1 To 4
+            Oben = Style.Abstand_Oben + ((Loop1 - 1) \ 2) * Systemhöhe
+            Beginn = 0
+            For Loop2 = 1 To 7
+                VZ_takt(Loop1, Loop2) = VZ_Gesamt(Loop2)
+            Next Loop2
+            For Loop2 = 1 To TPos(Loop1)
+                Note = TaktNoten(Loop1, Loop2)
+                x = CInt(TaktX(Loop1).X + Beginn * TaktX(Loop1).Width / 16) + 10
+                Beginn += Get_Schläge_Note(Note.Dauer)
+                Schritt = Get_ZwischenRaum_Nr(Note.Oktave, Note.Tonhöhe)
+                y = Oben + Get_Noten_Pos(Schritt)
+                TaktNoten(Loop1, Loop2).Bereich = New Rectangle(x, y - 4, 11, 8)
+                If Note.Unsichtbar = True Then Continue For
+                Farbe = Note.Farbe
+                If Farbe Is Nothing Then Farbe = Style.Notenfarbe
+                If Selektierung.X = Loop1 And Selektierung.Y = Loop2 Then Farbe = Style.Ausgewählt_Color
+                Notenstift = New Pen(Farbe, 1.5F)
+                'Richtung -1: Hals nach oben (rechts am Kopf), 1: nach unten (links), unter der Mittellinie oben
+                Richtung = 1
+                If Schritt > 0 Then Richtung = -1
+
+                For Loop3 = 6 To Math.Abs(Schritt) Step 2
+                    grf.DrawLine(Stift, x - 4, Oben + Get_Noten_Pos(Loop3 * Math.Sign(Schritt)), x + 15, Oben + Get_Noten_Pos(Loop3 * Math.Sign(Schritt)))
+                Next Loop3
+                If Note.Vorzeichen <> VZ_takt(Loop1, Note.Tonhöhe) Then
+                    Vorzeichen_Zeichnen(grf, Notenstift, Note.Vorzeichen, x - 8, y)
+                    VZ_takt(Loop1, Note.Tonhöhe) = Note.Vorzeichen
+                End If
+                If Note.Dauer <= 3 Then
+                    grf.DrawEllipse(Notenstift, x, y - 4, 11, 8)
+                Else
+                    grf.FillEllipse(Farbe, x, y - 4, 11, 8)
+                End If
+                If Note.Dauer <> 1 Then
+                    Hals_X = x + 5 - 5 * Richtung
+                    Hals_Y = y + 30 * Richtung
+                    grf.DrawLine(Notenstift, Hals_X, y, Hals_X, Hals_Y)
+                    If Note.Dauer >= 8 Then grf.DrawLine(Notenstift, Hals_X, Hals_Y, Hals_X + 7, Hals_Y - 10 * Richtung)
+                    If Note.Dauer >= 16 Then grf.DrawLine(Notenstift, Hals_X, Hals_Y - 6 * Richtung, Hals_X + 7, Hals_Y - 16 * Richtung)
+                End If
+                If Note.Dauer = 3 Or Note.Dauer = 5 Or Note.Dauer = 9 Then grf.FillEllipse(Farbe, x + 14, y - 2 - 4 * (1 - Math.Abs(Schritt Mod 2)), 4, 4)
+                'Haltebogen zur nächsten Note, von der letzten bis zum Taktende
+                If Note.Haltebogen = True Then
+                    Hals_X = TaktX(Loop1).Right - 2
+                    If Loop2 < TPos(Loop1) Then Hals_X = CInt(TaktX(Loop1).X + Beginn * TaktX(Loop1).Width / 16) + 10
+                    grf.DrawArc(Notenstift, x + 6, y - 4 - 6 * Richtung, Math.Max(Hals_X - x, 4), 8, 90 + 90 * Richtung, 180)
+                End If
+                'Triole: die 3 steht über der folgenden (mittleren) Note, jenseits der Hälse
+                If Note.Triole = True Then grf.DrawString("3", Triolen_Schrift, Farbe, CInt(TaktX(Loop1).X + Beginn * TaktX(Loop1).Width / 16) + 12, y + 38 * Richtung - 6)
+            Next Loop2
+        Next Loop1
+
+        'Tonhöhe unter der Maus, wo ein Klick schreiben würde
+        For Loop1 = 1 To 4
+            If TaktX(Loop1).Contains(Mausposition) Then grf.DrawEllipse(Pens.Gray, Snipp_In.X - 5, Snipp_In.Y - 4, 11, 8)
+        Next Loop1
+
+        grf.Dispose()
+        e.Graphics.DrawImage(_backBuffer, 0, 0)
+        MyBase.OnPaint(e)
+    End Sub
+
+    ''' <summary>
+    ''' Art uses the Vorzeichen codes: 1 sharp, 2 flat, 0 natural; x is the sign's middle, y the
+    ''' note's height.
+    ''' </summary>
+    Private Sub Vorzeichen_Zeichnen(grf As Graphics, Stift As Pen, Art As Integer, x As Integer, y As Integer)
+        If Art = 1 Then
+            grf.DrawLine(Stift, x - 2, y - 8, x - 2, y + 8)
+            grf.DrawLine(Stift, x + 2, y - 9, x + 2, y + 7)
+            grf.DrawLine(Stift, x - 5, y - 2, x + 5, y - 4)
+            grf.DrawLine(Stift, x - 5, y + 4, x + 5, y + 2)
+        ElseIf Art = 2 Then
+            grf.DrawLine(Stift, x - 3, y - 12, x - 3, y + 4)
+            grf.DrawBezier(Stift, x - 3, y - 1, x + 6, y - 6, x + 5, y + 1, x - 3, y + 4)
+        Else
+            grf.DrawLine(Stift, x - 3, y - 8, x - 3, y + 4)
+            grf.DrawLine(Stift, x + 3, y - 4, x + 3, y + 8)
+            grf.DrawLine(Stift, x - 3, y - 2, x + 3, y - 4)
+            grf.DrawLine(Stift, x - 3, y + 4, x + 3, y + 2)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Tonnummer 1 to 7 maps to 6 down to 0, and each octave shifts the result by 7, so a higher
     ''' pitch gives a smaller number. For example, Tonnummer 5 in Oktave 1 gives 2 - 7 = -5.
     ''' </summary>
