@@ -320,11 +320,12 @@ Module md_funktionen_ablesen
 
             'neue funktionen generieren
             Do
-                ' Consecutive chords never share a function. Every Funktionswahl list has at least
-                ' three entries, so the loop ends.
+                ' Consecutive chords never share a function, and a chord the key cannot spell (one
+                ' tone back, e.g. minor DD in key 4) is drawn again. Every Funktionswahl list has at
+                ' least three entries, so the loop ends.
                 Aufgaben(i).Funktion = Funktionswahl(r.Next(Funktionswahl.Length))
-            Loop Until Aufgaben(i).Funktion.Funktion <> Aufgaben(i - 1).Funktion.Funktion
-            Aufgaben(i).Ton = md_harmonie.Funktions_Töne(Aufgaben(i).Funktion.Funktion, Zusätze_Zusammenfügen(Aufgaben(i).Funktion.Zusatz), Tonart, Minornoten)
+                Aufgaben(i).Ton = md_harmonie.Funktions_Töne(Aufgaben(i).Funktion.Funktion, Zusätze_Zusammenfügen(Aufgaben(i).Funktion.Zusatz), Tonart, Minornoten)
+            Loop Until Aufgaben(i).Funktion.Funktion <> Aufgaben(i - 1).Funktion.Funktion And Aufgaben(i).Ton.Length > 1
 
             'ton festlegen
             Töne_Eingrenzen = Aufgaben(i).Ton.Clone

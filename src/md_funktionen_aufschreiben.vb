@@ -470,6 +470,9 @@ neue_auswahl:
             End If
             Aufgaben(i).Ton = md_harmonie.Funktions_Töne(Aufgaben(i).Funktion.Funktion, _
                                                             Zusätze_Zusammenfügen(Aufgaben(i).Funktion.Zusatz), Tonart, Moll)
+            ' A chord the key cannot spell comes back as one tone (e.g. minor DD in key 4) and is
+            ' drawn again.
+            If Aufgaben(i).Ton.Length = 1 Then GoTo neue_auswahl
             ' Preset note for this chord, chosen by ts_nächster_ton.
             Noten(i) = Convert_Notentyp(ts_nächster_ton(Aufgaben(i).Ton))
             Aufgaben(i).Funktion.Basston = Aufgaben(i).Ton(Rand.Next(Aufgaben(i).Ton.Length)).Besonderheit
