@@ -768,7 +768,8 @@ Public Class NotenControl
     ''' mouse and the toolbar accidental before it, and a click behind the last note appends.
     ''' </summary>
     Private Sub NotenControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        If e.Button <> MouseButtons.Left Then Exit Sub
+        ' Voice 0 is set after a check and locks the result.
+        If e.Button <> MouseButtons.Left Or Aktuelle_Stimme = 0 Then Exit Sub
         ' Works out the position afresh, so a click needs no mouse move before it.
         NotenControl_MouseMove(sender, e)
         For j As Integer = 1 To 4
