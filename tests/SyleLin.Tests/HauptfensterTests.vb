@@ -111,11 +111,10 @@ Public Class HauptfensterTests
         Dim Generalbass = Function() Haupt.Controls.OfType(Of ctl_tonsatz)().Count()
         Haupt.Show()
         Try
-            Dim Vorher As Integer = Generalbass()
             Umgebung.Aufrufen(Haupt, "GeneralbassToolStripMenuItem_Click", Haupt.GeneralbassToolStripMenuItem, EventArgs.Empty)
             Assert.True(Haupt.pnl_gb_header.Visible)
             Assert.Equal(Haupt.pnl_ts_header.Location.Y, Haupt.pnl_gb_header.Location.Y)
-            Assert.Equal(Vorher + 1, Generalbass())
+            Assert.Equal(1, Generalbass())
 
             md_main.Restore_Panel_Locations()
             Assert.False(Haupt.pnl_gb_header.Visible)
