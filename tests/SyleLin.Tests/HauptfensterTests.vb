@@ -108,17 +108,17 @@ Public Class HauptfensterTests
     Public Sub Generalbass_wird_gezeigt_und_von_Restore_Panel_Locations_weggenommen()
         Umgebung.Vorbereiten("anna")
         Dim Haupt = Umgebung.Hauptfenster
-        Dim Generalbass = Function() Haupt.Controls.OfType(Of ctl_tonsatz)().Count()
+        Dim Generalbass = Function() Haupt.Controls.Contains(DirectCast(Umgebung.Feld(GetType(md_generalbass), "TonsatzControl"), Control))
         Haupt.Show()
         Try
             Umgebung.Aufrufen(Haupt, "GeneralbassToolStripMenuItem_Click", Haupt.GeneralbassToolStripMenuItem, EventArgs.Empty)
             Assert.True(Haupt.pnl_gb_header.Visible)
             Assert.Equal(Haupt.pnl_ts_header.Location.Y, Haupt.pnl_gb_header.Location.Y)
-            Assert.Equal(1, Generalbass())
+            Assert.True(Generalbass())
 
             md_main.Restore_Panel_Locations()
             Assert.False(Haupt.pnl_gb_header.Visible)
-            Assert.Equal(0, Generalbass())
+            Assert.False(Generalbass())
         Finally
             Haupt.Hide()
         End Try

@@ -10,7 +10,7 @@ Module Umgebung
         md_xml.Pfad_AppData = Ordner
         md_xml.Pfad_Benutzer = Ordner & "users/"
         md_xml.Pfad_TEMP = Ordner
-        md_xml.Pfad_Programm = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+        md_xml.Pfad_Programm = Path.GetDirectoryName(GetType(Umgebung).Assembly.Location) & "/"
         md_xml.Pfade_Überprüfen()
         md_xml.Create_New_User(Benutzer)
         Hauptfenster.Benutzername = Benutzer
