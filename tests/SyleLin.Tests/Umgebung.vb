@@ -5,7 +5,26 @@ Imports System.IO
 ''' folder, its data lies beside the tests, and a user is signed in.
 ''' </summary>
 Module Umgebung
+    ' Mono's finalizer lays out the ToolStripTextBox of a ctl_tonsatz that was never disposed, which
+    ' throws on the finalizer thread and ends the test process. The sheets the program takes off
+    ' frm_main are therefore disposed before the next test and when the process ends.
+    Private ReadOnly Abgenommen As New List(Of Control)
+    Private ReadOnly Beobachtet As New HashSet(Of frm_main)
+
+    Private Sub Abgenommene_Freigeben()
+        For Each c As Control In Abgenommen.ToArray()
+            Try
+                If c.Parent Is Nothing AndAlso Not c.IsDisposed Then c.Dispose()
+            Catch
+            End Try
+        Next
+        Abgenommen.Clear()
+    End Sub
+
     Function Vorbereiten(Optional ByVal Benutzer As String = "anna") As String
+        Abgenommene_Freigeben()
+        If Beobachtet.Count = 0 Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Abgenommene_Freigeben()
+        If Beobachtet.Add(Hauptfenster) Then AddHandler Hauptfenster.ControlRemoved, Sub(s, e) Abgenommen.Add(e.Control)
         Dim Ordner As String = Path.Combine(Path.GetTempPath(), "sylelin_" & Guid.NewGuid().ToString("N")) & "/"
         md_xml.Pfad_AppData = Ordner
         md_xml.Pfad_Benutzer = Ordner & "users/"
