@@ -478,7 +478,7 @@ Public Class NotenControl
     ''' Art uses the Vorzeichen codes: 1 sharp, 2 flat, 0 natural; x is the sign's middle, y the
     ''' note's height.
     ''' </summary>
-    Private Sub Vorzeichen_Zeichnen(ByVal g As Graphics, ByVal Stift As Pen, ByVal Art As Integer, ByVal x As Integer, ByVal y As Integer)
+    Friend Shared Sub Vorzeichen_Zeichnen(ByVal g As Graphics, ByVal Stift As Pen, ByVal Art As Integer, ByVal x As Integer, ByVal y As Integer)
         If Art = 1 Then
             g.DrawLine(Stift, x - 2, y - 8, x - 2, y + 8)
             g.DrawLine(Stift, x + 2, y - 9, x + 2, y + 7)

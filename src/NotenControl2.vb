@@ -442,8 +442,8 @@ Public Class NotenControl2
             x = Style.Abstand_Links + 8
             grf.DrawCurve(New Pen(Color.Black, 2), New Point() {New Point(x + 12, Oben + 30), New Point(x + 8, Oben + 26), New Point(x + 13, Oben + 21), New Point(x + 19, Oben + 29), New Point(x + 12, Oben + 37), New Point(x + 3, Oben + 30), New Point(x + 7, Oben + 17), New Point(x + 16, Oben + 3), New Point(x + 14, Oben - 8), New Point(x + 9, Oben + 2), New Point(x + 12, Oben + 22), New Point(x + 14, Oben + 46), New Point(x + 9, Oben + 51), New Point(x + 5, Oben + 46)})
             For Loop2 = 1 To Math.Min(Math.Abs(Tonart_i), 7)
-                If Tonart_i > 0 Then Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 1, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(Kreuz_Schritte(Loop2 - 1)))
-                If Tonart_i < 0 Then Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 2, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(B_Schritte(Loop2 - 1)))
+                If Tonart_i > 0 Then NotenControl.Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 1, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(Kreuz_Schritte(Loop2 - 1)))
+                If Tonart_i < 0 Then NotenControl.Vorzeichen_Zeichnen(grf, New Pen(Color.Black, 1.5F), 2, x + 30 + Loop2 * 8, Oben + Get_Noten_Pos(B_Schritte(Loop2 - 1)))
             Next Loop2
             If Loop1 = 0 And Len(Takt) = 2 Then
                 grf.DrawString(Takt.Substring(0, 1), Schrift, Brushes.Black, TaktX(1).X - 18, Oben - 1)
@@ -479,7 +479,7 @@ Public Class NotenControl2
                     grf.DrawLine(Stift, x - 4, Oben + Get_Noten_Pos(Loop3 * Math.Sign(Schritt)), x + 15, Oben + Get_Noten_Pos(Loop3 * Math.Sign(Schritt)))
                 Next Loop3
                 If Note.Vorzeichen <> VZ_takt(Loop1, Note.Tonhöhe) Then
-                    Vorzeichen_Zeichnen(grf, Notenstift, Note.Vorzeichen, x - 8, y)
+                    NotenControl.Vorzeichen_Zeichnen(grf, Notenstift, Note.Vorzeichen, x - 8, y)
                     VZ_takt(Loop1, Note.Tonhöhe) = Note.Vorzeichen
                 End If
                 If Note.Dauer <= 3 Then
@@ -514,27 +514,6 @@ Public Class NotenControl2
         grf.Dispose()
         e.Graphics.DrawImage(_backBuffer, 0, 0)
         MyBase.OnPaint(e)
-    End Sub
-
-    ''' <summary>
-    ''' Art uses the Vorzeichen codes: 1 sharp, 2 flat, 0 natural; x is the sign's middle, y the
-    ''' note's height.
-    ''' </summary>
-    Private Sub Vorzeichen_Zeichnen(grf As Graphics, Stift As Pen, Art As Integer, x As Integer, y As Integer)
-        If Art = 1 Then
-            grf.DrawLine(Stift, x - 2, y - 8, x - 2, y + 8)
-            grf.DrawLine(Stift, x + 2, y - 9, x + 2, y + 7)
-            grf.DrawLine(Stift, x - 5, y - 2, x + 5, y - 4)
-            grf.DrawLine(Stift, x - 5, y + 4, x + 5, y + 2)
-        ElseIf Art = 2 Then
-            grf.DrawLine(Stift, x - 3, y - 12, x - 3, y + 4)
-            grf.DrawBezier(Stift, x - 3, y - 1, x + 6, y - 6, x + 5, y + 1, x - 3, y + 4)
-        Else
-            grf.DrawLine(Stift, x - 3, y - 8, x - 3, y + 4)
-            grf.DrawLine(Stift, x + 3, y - 4, x + 3, y + 8)
-            grf.DrawLine(Stift, x - 3, y - 2, x + 3, y - 4)
-            grf.DrawLine(Stift, x - 3, y + 4, x + 3, y + 2)
-        End If
     End Sub
 
     ''' <summary>
