@@ -1021,19 +1021,18 @@ Partial Class frm_main
         'pnl_hörbeispiele_header
         '
         Me.pnl_hörbeispiele_header.Controls.Add(Me.Label11)
-        Me.pnl_hörbeispiele_header.Controls.Add(Me.grd_hörbeispiele)
         Me.pnl_hörbeispiele_header.Controls.Add(Me.lbl_hörbeispiele_vorspielung)
         Me.pnl_hörbeispiele_header.Controls.Add(Me.lbl_hörbeispiele_verbleibende_zeit)
         Me.pnl_hörbeispiele_header.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.pnl_hörbeispiele_header.Location = New System.Drawing.Point(1200, 38)
         Me.pnl_hörbeispiele_header.Name = "pnl_hörbeispiele_header"
-        Me.pnl_hörbeispiele_header.Size = New System.Drawing.Size(760, 150)
+        Me.pnl_hörbeispiele_header.Size = New System.Drawing.Size(760, 23)
         Me.pnl_hörbeispiele_header.Visible = False
         '
         'Label11
         '
         Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
-        Me.Label11.Location = New System.Drawing.Point(6, 6)
+        Me.Label11.Location = New System.Drawing.Point(6, 0)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(300, 22)
         Me.Label11.Text = "Hörbeispiele"
@@ -1045,7 +1044,7 @@ Partial Class frm_main
         Me.grd_hörbeispiele.BackgroundColor = System.Drawing.SystemColors.Control
         Me.grd_hörbeispiele.ColumnCount = 4
         Me.grd_hörbeispiele.ColumnHeadersVisible = False
-        Me.grd_hörbeispiele.Location = New System.Drawing.Point(6, 32)
+        Me.grd_hörbeispiele.Location = New System.Drawing.Point(6, 220)
         Me.grd_hörbeispiele.Name = "grd_hörbeispiele"
         Me.grd_hörbeispiele.ReadOnly = True
         Me.grd_hörbeispiele.RowHeadersVisible = False
@@ -1054,16 +1053,16 @@ Partial Class frm_main
         '
         'lbl_hörbeispiele_vorspielung
         '
-        Me.lbl_hörbeispiele_vorspielung.Location = New System.Drawing.Point(6, 110)
+        Me.lbl_hörbeispiele_vorspielung.Location = New System.Drawing.Point(310, 2)
         Me.lbl_hörbeispiele_vorspielung.Name = "lbl_hörbeispiele_vorspielung"
-        Me.lbl_hörbeispiele_vorspielung.Size = New System.Drawing.Size(360, 20)
+        Me.lbl_hörbeispiele_vorspielung.Size = New System.Drawing.Size(220, 20)
         Me.lbl_hörbeispiele_vorspielung.Text = ""
         '
         'lbl_hörbeispiele_verbleibende_zeit
         '
-        Me.lbl_hörbeispiele_verbleibende_zeit.Location = New System.Drawing.Point(380, 110)
+        Me.lbl_hörbeispiele_verbleibende_zeit.Location = New System.Drawing.Point(540, 2)
         Me.lbl_hörbeispiele_verbleibende_zeit.Name = "lbl_hörbeispiele_verbleibende_zeit"
-        Me.lbl_hörbeispiele_verbleibende_zeit.Size = New System.Drawing.Size(360, 20)
+        Me.lbl_hörbeispiele_verbleibende_zeit.Size = New System.Drawing.Size(212, 20)
         Me.lbl_hörbeispiele_verbleibende_zeit.Text = ""
         '
         'pnl_hörbeispiele_eingabe
@@ -1080,6 +1079,7 @@ Partial Class frm_main
         Me.pnl_hörbeispiele_eingabe.Controls.Add(Me.txt_hörbeispiele_begründung2)
         Me.pnl_hörbeispiele_eingabe.Controls.Add(Me.lbl_hörbeispiele_auflösung_antwort2)
         Me.pnl_hörbeispiele_eingabe.Controls.Add(Me.lbl_hörbeispiele_auflösung_begründung2)
+        Me.pnl_hörbeispiele_eingabe.Controls.Add(Me.grd_hörbeispiele)
         Me.pnl_hörbeispiele_eingabe.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.pnl_hörbeispiele_eingabe.Location = New System.Drawing.Point(1200, 232)
         Me.pnl_hörbeispiele_eingabe.Name = "pnl_hörbeispiele_eingabe"
@@ -1270,8 +1270,8 @@ Partial Class frm_main
         '
         'frm_main
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' No scaling to the font: the code places the panels at fixed pixel positions.
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(784, 742)
         Me.Controls.Add(Me.MediaPlayer)
         Me.Controls.Add(Me.tab_statistiken)

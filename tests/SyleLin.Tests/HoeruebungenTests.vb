@@ -69,6 +69,7 @@ Public Class HoeruebungenTests
         Starten(Einstellungen)
         Assert.Equal(0, H.Aktuelle_AufgabenNr)
         Assert.True(H.pnl_int_eingabe.Visible)
+        Assert.Equal(H.pnl_int_header.Bottom - 1, H.pnl_toolbar.Top)   ' die Symbolleiste liegt ganz unter dem Kopf
 
         Vorspielen(GetType(md_intervalle), "Aktuelles_Intervall", 4, "_Timer1", "_Timer2")
         Assert.False(H.mnu_main.Enabled)
@@ -165,6 +166,7 @@ Public Class HoeruebungenTests
         Assert.Equal(18, H.Aktuelle_AufgabenNr)
         Assert.True(H.pnl_hörbeispiele_eingabe.Visible)
         Assert.False(H.grd_hörbeispiele.Visible)
+        Assert.True(H.pnl_hörbeispiele_header.Top >= H.mnu_main.Bottom)   ' das Menü bleibt frei
 
         ' Das zweite Vorspielen kommt nur, wenn das Ende des ersten HörbeispielFortsetzen auslöst.
         Vorspielen(GetType(md_hörbeispiele), "Aktuelle_Vorspielung", 2, "_Timer1")
@@ -179,6 +181,7 @@ Public Class HoeruebungenTests
         Dim Gesamt = 2 + Begründungen
         Assert.Equal((Gesamt - 1) & "/" & Gesamt & " " & Math.Round(100 / Gesamt * (Gesamt - 1), 1) & "%", Überprüfen())
         Assert.True(H.grd_hörbeispiele.Visible)
+        Assert.True(H.grd_hörbeispiele.Parent.ClientRectangle.Contains(H.grd_hörbeispiele.Bounds))
         Assert.Equal(Color.LightGreen, H.txt_hörbeispiele_antwort1.BackColor)
         Assert.Equal(Color.OrangeRed, H.txt_hörbeispiele_antwort2.BackColor)
         Assert.Equal(Umgebung.Feld(GetType(md_hörbeispiele), "Anz_Lösung2"), H.lbl_hörbeispiele_auflösung_antwort2.Text)
