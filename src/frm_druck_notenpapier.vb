@@ -113,6 +113,8 @@ Public Class frm_druck_notenpapier
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Werte_Übernehmen()
         If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' Mono's preview leaves its own print controller on Druck.
+            Druck.PrintController = New Printing.StandardPrintController
             Druck.Print()
         End If
     End Sub

@@ -149,9 +149,11 @@ Public Class frm_main
     End Sub
 
     Private Sub frm_main_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' The help window is not owned by this one; closing it lets the program end.
-        For Each Fenster As Form In Application.OpenForms.OfType(Of frm_hilfe)().ToArray()
-            Fenster.Close()
+        ' Closing this window ends the program, which ends only after all forms close: the windows
+        ' it does not own (the help window, the hidden status form that Mono's print preview keeps
+        ' open) are closed too.
+        For Each Fenster As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If Fenster IsNot Me Then Fenster.Close()
         Next
     End Sub
 

@@ -137,7 +137,7 @@ Public Class HauptfensterTests
     End Sub
 
     <Fact>
-    Public Sub Hauptfenster_lädt_zeigt_Hilfe_und_Beenden_schließt_es_samt_Hilfe()
+    Public Sub Hauptfenster_lädt_zeigt_Hilfe_und_Info_und_Beenden_schließt_alle_Fenster()
         ' A fresh main window, as at start, so that its Load runs here.
         MyProject.Forms.frm_main = Nothing
         Umgebung.Vorbereiten("anna")
@@ -150,6 +150,15 @@ Public Class HauptfensterTests
         Umgebung.Aufrufen(Haupt, "HilfeAnzeigenToolStripMenuItem_Click", Haupt.HilfeAnzeigenToolStripMenuItem, EventArgs.Empty)
         Dim Hilfe = Application.OpenForms.OfType(Of frm_hilfe)().Single()
         Assert.Equal("Hilfe", Hilfe.Text)
+
+        ' Info shows the program's maker and copyright, as the welcome window does (here the test
+        ' runner is the entry assembly, so its attributes are read from the program's).
+        Dim Programm = New ApplicationServices.AssemblyInfo(GetType(frm_info).Assembly)
+        Assert.Equal("Belmemex Software|Copyright 2011 by Belmemex Software", Programm.CompanyName & "|" & Programm.Copyright)
+        ' A hidden form left open, as Mono's print preview leaves its status form, ends with it.
+        Dim Verborgen As New Form
+        Verborgen.Show()
+        Verborgen.Hide()
 
         ' What plays is stopped on closing: the player reports a stop, never an end of play.
         Dim Zustände As New List(Of Integer)
@@ -164,6 +173,7 @@ Public Class HauptfensterTests
         Assert.True(Geschlossen)
         Assert.True(Haupt.IsDisposed)
         Assert.True(Hilfe.IsDisposed)
+        Assert.True(Verborgen.IsDisposed)
         Assert.Equal({3, 1}, Zustände)
         Assert.False(Object.ReferenceEquals(Haupt, Umgebung.Hauptfenster))
     End Sub

@@ -87,7 +87,7 @@ Public Class StatistikTests
     End Sub
 
     <Fact>
-    Public Sub Notenpapier_zeigt_die_gewählte_Zahl_an_Systemen()
+    Public Sub Notenpapier_zeigt_die_gewählte_Zahl_an_Systemen_und_druckt_auf_den_Drucker()
         Umgebung.Vorbereiten("anna")
         ' Not shown: under Mono without a printer its Load fails on DefaultPageSettings.Margins.
         Dim Papier As New frm_druck_notenpapier
@@ -95,6 +95,18 @@ Public Class StatistikTests
         Umgebung.Aufrufen(Papier, "Button5_Click", Papier, EventArgs.Empty)
         Dim Seite = Seite_Drucken(Papier.Druck)
         Assert.Equal(3 * 5, Linien_Zählen(Seite, Seite.Width \ 2))
+
+        ' Drucken, OK in the print dialog: the page goes to the printer, even after Mono's preview
+        ' control has left its preview controller on the document.
+        Papier.Druck.PrintController = New PreviewPrintController
+        Dim Steuerung As PrintController = Nothing
+        AddHandler Papier.Druck.BeginPrint, Sub(s, e)
+                                               Steuerung = Papier.Druck.PrintController
+                                               e.Cancel = True   ' no printer here
+                                           End Sub
+        Umgebung.Mit_Dialogen(Sub() Umgebung.Aufrufen(Papier, "Button3_Click", Papier, EventArgs.Empty),
+                              Sub(f) f.DialogResult = DialogResult.OK)
+        Assert.IsType(Of StandardPrintController)(Steuerung)
     End Sub
 
     <Fact>
