@@ -224,6 +224,11 @@ Public Class ctl_tonsatz
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' Mono sizes a ToolStripTextBox by its text (0 px while empty); these keep the designed widths.
+        txt_anzahl_noten.TextBox.MinimumSize = New Size(25, 0)
+        txt_anzahl_noten.TextBox.MaximumSize = New Size(25, 0)
+        txt_taktstriche.TextBox.MinimumSize = New Size(100, 0)
+        txt_taktstriche.TextBox.MaximumSize = New Size(100, 0)
         AddHandler Me.MouseMove, AddressOf NotenControl_MouseMove
         AddHandler Me.MouseDown, AddressOf NotenControl_MouseDown
     End Sub

@@ -75,6 +75,14 @@ Public Class TonsatzTests
         Assert.True(Ed.str_editmodus.Visible)
         Assert.Equal("34", Ed.Taktart)
         Assert.Equal(Übersetzen(284), Ed.Get_Tonart())
+        ' Its boxes have their designed widths; a count and bar lines typed there take effect.
+        Assert.Equal({25, 100}, {Ed.txt_anzahl_noten.TextBox.Width, Ed.txt_taktstriche.TextBox.Width})
+        Ed.txt_anzahl_noten.Text = "6"
+        Umgebung.Aufrufen(Ed, "btn_anzahl_noten_ok_Click", Ed, EventArgs.Empty)
+        Ed.txt_taktstriche.Text = "2,4"
+        Umgebung.Aufrufen(Ed, "txt_taktstriche_ok_Click", Ed, EventArgs.Empty)
+        Assert.Equal(6, CInt(Umgebung.Feld(Ed, "Anzahl_Noten")))
+        Assert.Equal({False, False, True, False, True, False, False}, DirectCast(Umgebung.Feld(Ed, "Taktstrich"), Boolean()))
 
         ' Eine Datei in der Form, die btn_speichern schreibt (nur Stimme 4; eine nie belegte
         ' Stelle mit Dauer 0; Zusätze mit "/"), dazu "-1" als "kein Basston".
