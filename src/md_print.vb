@@ -27,7 +27,29 @@ Module md_print
     End Sub
 
     Private Sub Druck_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles Druck.PrintPage
+        ' The exercise on screen: its header (title and settings) and below it the answer panel
+        ' with the marks, each scaled to the margin width.
+        Dim Panels() As Panel
+        Select Case frm_main.Aktuelle_AufgabenNr
+            Case 0 : Panels = {frm_main.pnl_int_header, frm_main.pnl_int_eingabe}
+            Case 1 : Panels = {frm_main.pnl_fkt_header, frm_main.pnl_fkt_eingabe}
+            Case 3 : Panels = {frm_main.pnl_akk_header, frm_main.pnl_akk_eingabe}
+            Case Else : Exit Sub
+        End Select
 
+        Dim Y As Single = e.MarginBounds.Top
+        For Each Bereich As Panel In Panels
+            Dim Bild As New Bitmap(Bereich.Width, Bereich.Height)
+            Bereich.DrawToBitmap(Bild, Bereich.ClientRectangle)
+            ' Mono draws no child controls into the bitmap: each is drawn at its place, lowest first.
+            For Each Teil As Control In Bereich.Controls.Cast(Of Control)().Reverse()
+                If Teil.Visible Then Teil.DrawToBitmap(Bild, Teil.Bounds)
+            Next
+            Dim Höhe As Single = Bild.Height * e.MarginBounds.Width / Bild.Width
+            e.Graphics.DrawImage(Bild, e.MarginBounds.Left, Y, e.MarginBounds.Width, Höhe)
+            Y += Höhe
+            Bild.Dispose()
+        Next
     End Sub
 
 End Module

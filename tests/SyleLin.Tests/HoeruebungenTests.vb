@@ -55,6 +55,17 @@ Public Class HoeruebungenTests
         Return Panel.Controls.OfType(Of Label)().Any(Function(l) l.BackColor = Color.OrangeRed AndAlso l.Text = Text)
     End Function
 
+    ''' <summary>
+    ''' Drucken in the toolbar: the page shows the header (dark text at its top) and the answers
+    ''' with their marks (OrangeRed).
+    ''' </summary>
+    Private Sub Druckseite_zeigt_Kopf_und_Korrektur()
+        Dim Blatt = NotendruckTests.Seite(GetType(md_print), "Druck")
+        Dim Punkte = (From y In Enumerable.Range(25, 500) From x In Enumerable.Range(25, 375) Select Blatt.GetPixel(2 * x, 2 * y)).ToArray()
+        Assert.Contains(Punkte.Take(Punkte.Length \ 5), Function(p) p.GetBrightness() < 0.3)
+        Assert.Contains(Punkte, Function(p) p.ToArgb() = Color.OrangeRed.ToArgb())
+    End Sub
+
     <Fact>
     Public Sub Intervalldiktat_wertet_drei_richtige_und_eine_falsche_Antwort()
         Umgebung.Vorbereiten("iris")
@@ -83,6 +94,7 @@ Public Class HoeruebungenTests
         Dim Richtig1 = CStr(Antworten(0).Items(Aufgaben(1).Intervall_ID - 1))
 
         Assert.Equal("3/4 75%", Überprüfen())
+        Druckseite_zeigt_Kopf_und_Korrektur()
         Assert.True(Korrekturtext(H.pnl_int_eingabe, Richtig1))
         Assert.True(H.mnu_main.Enabled)
         Assert.Equal({75.0F}, Gespeichert(0))
@@ -118,6 +130,7 @@ Public Class HoeruebungenTests
         Antworten(3).SelectedIndex = (Akkorde(2).Umkehrung + 1) Mod 4   ' Akkord 2: falsche Umkehrung
 
         Assert.Equal("6/8 75%", Überprüfen())
+        Druckseite_zeigt_Kopf_und_Korrektur()
         Assert.True(Korrekturtext(H.pnl_akk_eingabe, "Akkord: " & H.var_Akkorde.Auswahl(Akkorde(1).Lösung)))
         Assert.Equal({75.0F}, Gespeichert(3))
         H.Hide()
@@ -149,6 +162,7 @@ Public Class HoeruebungenTests
         Antworten(0).SelectedItem = Antworten(0).Items.Cast(Of String)().First(Function(f) f <> Aufgaben(1).Funktion.Funktion)
 
         Assert.Equal("3/4 75%", Überprüfen())
+        Druckseite_zeigt_Kopf_und_Korrektur()
         Assert.True(Korrekturtext(H.pnl_fkt_eingabe, md_language.Übersetzen(308) & Aufgaben(1).Funktion.Funktion))
         Assert.Equal({75.0F}, Gespeichert(1))
         H.Hide()

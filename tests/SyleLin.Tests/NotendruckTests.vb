@@ -41,8 +41,8 @@ Public Class NotendruckTests
     End Sub
 
     ''' <summary>Raises the document's PrintPage on a page bitmap, as the preview would.</summary>
-    Private Shared Function Seite(ByVal Steuerelement As Control, ByVal Dokument As String) As Bitmap
-        Dim Druck = DirectCast(Umgebung.Feld(Steuerelement, "_" & Dokument), PrintDocument)
+    Friend Shared Function Seite(ByVal Besitzer As Object, ByVal Dokument As String) As Bitmap
+        Dim Druck = DirectCast(Umgebung.Feld(Besitzer, "_" & Dokument), PrintDocument)
         Dim Blatt As New Bitmap(850, 1100)
         Using g = Graphics.FromImage(Blatt)
             g.Clear(Color.White)
