@@ -28,7 +28,11 @@ Module md_int_ablesen
     ''' </summary>
     Public Sub Int_Ablesen_Deaktivieren()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
+        Do While frm_main.pnl_int_ablesen_eingabe.Controls.Count > 0
+            frm_main.pnl_int_ablesen_eingabe.Controls(0).Dispose()
+        Loop
         frm_main.pnl_int_ablesen_eingabe.Controls.Clear()
         cbo_intervall = Nothing
         cbo_intervall2 = Nothing
@@ -69,14 +73,13 @@ Module md_int_ablesen
                 ' IntB starts at IntA, so the second note is never lower on the staff than the
                 ' first and Intervall is never negative.
                 IntB = Zufallsgenerator.Next(IntA, 13)
-                Ton1.TonNr = IntA Mod 7
-                Ton2.TonNr = IntB Mod 7
-                ' Mod 7 leaves 0 for multiples of 7, and this maps that to TonNr 1, so TonNr is
-                ' never 0.
+                Ton1.TonNr = (IntA - 1) Mod 7 + 1
+                Ton2.TonNr = (IntB - 1) Mod 7 + 1
+                ' TonNr runs from 1 to 7, so TonNr is never 0.
                 If Ton1.TonNr = 0 Then Ton1.TonNr = 1
                 If Ton2.TonNr = 0 Then Ton2.TonNr = 1
-                Ton1.Oktave = IntA \ 7
-                Ton2.Oktave = IntB \ 7
+                Ton1.Oktave = (IntA - 1) \ 7
+                Ton2.Oktave = (IntB - 1) \ 7
                 ' Next(3) gives 0, 1 or 2, drawn independently for each note.
                 Ton1.Vorzeichen = Zufallsgenerator.Next(3)
                 Ton2.Vorzeichen = Zufallsgenerator.Next(3)
