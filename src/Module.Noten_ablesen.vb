@@ -19,6 +19,14 @@ Module md_noten_ablesen
     ''' </summary>
     Sub Noten_Ablesen_Zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        ' The panel is shared by the note-sheet exercises and holds this one's controls only while
+        ' its sheet exists.
+        If TonsatzControl IsNot Nothing Then
+            TonsatzControl.Dispose()
+            For j As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
+                frm_main.pnl_noten_eingabe.Controls(j).Dispose()
+            Next
+        End If
         TonsatzControl = Nothing
         frm_main.pnl_noten_eingabe.Controls.Clear()
         txt_lösung = Nothing
