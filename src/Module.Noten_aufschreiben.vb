@@ -18,6 +18,14 @@ Module md_noten_aufschreiben
     ''' </summary>
     Sub Noten_aufschreiben_zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        ' The panel is shared by the note-sheet exercises and holds this one's controls only while
+        ' its sheet exists.
+        If TonsatzControl IsNot Nothing Then
+            TonsatzControl.Dispose()
+            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
+                frm_main.pnl_noten_eingabe.Controls(i).Dispose()
+            Next
+        End If
         TonsatzControl = Nothing
         frm_main.pnl_noten_eingabe.Controls.Clear()
     End Sub
