@@ -189,7 +189,7 @@ Public Class NotenControl
                 TaktNoten(Selektierung.X, i, Aktuelle_Stimme) = TaktNoten(Selektierung.X, i + 1, Aktuelle_Stimme)
             Next
             TPos(Selektierung.X, Aktuelle_Stimme) = TPos(Selektierung.X, Aktuelle_Stimme) - 1
-        Else
+        ElseIf TPos(Selektierung.X, Aktuelle_Stimme) = Selektierung.Y Then
             TPos(Selektierung.X, Aktuelle_Stimme) = TPos(Selektierung.X, Aktuelle_Stimme) - 1
         End If
         Selektierung = New Rectangle
@@ -669,7 +669,7 @@ Public Class NotenControl
         Else
             btn_stimme_1.Checked = True
             Aktuelle_Stimme = 1
-            btn_stimme_2.Enabled = False
+            btn_stimme_2.Enabled = nc_zweistimmig
             btn_stimme_1.Enabled = True
         End If
         Taktgröße_Neu_Berechnen()
@@ -818,6 +818,8 @@ Public Class NotenControl
             TaktNoten(TaktNr, TPos(TaktNr, Aktuelle_Stimme), Aktuelle_Stimme).Oktave = OktavNr
             TaktNoten(TaktNr, TPos(TaktNr, Aktuelle_Stimme), Aktuelle_Stimme).Tonhöhe = Tonnummer
             TaktNoten(TaktNr, TPos(TaktNr, Aktuelle_Stimme), Aktuelle_Stimme).Vorzeichen = Vorzeichen
+            TaktNoten(TaktNr, TPos(TaktNr, Aktuelle_Stimme), Aktuelle_Stimme).Haltebogen = False
+            TaktNoten(TaktNr, TPos(TaktNr, Aktuelle_Stimme), Aktuelle_Stimme).Triole = False
         Else
             ' The count grows first, then notes shift from the end down to Stelle + 1, so none is
             ' overwritten before it is copied. The slot at Stelle keeps the shifted note's
@@ -1030,6 +1032,7 @@ Public Class NotenControl
             Next
         End If
         TaktNoten(Selektierung.X, Selektierung.Y, Aktuelle_Stimme).Triole = Not TaktNoten(Selektierung.X, Selektierung.Y, Aktuelle_Stimme).Triole
+        Taktgröße_Neu_Berechnen()
         Me.Refresh()
     End Sub
 
@@ -1066,6 +1069,10 @@ Public Class NotenControl
         Sidetext_Format.FormatFlags = StringFormatFlags.DirectionVertical
         e.Graphics.DrawString(md_main.Get_Print_SideText()(0) & IIf(RD, Übersetzen(40), Übersetzen(78)), Sidetext_Font, Sidetext_Brush, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, Sidetext_Format)
         e.Graphics.DrawString(md_main.Get_Print_SideText()(1), Sidetext_Font, Sidetext_Brush, e.PageSettings.PrintableArea.Left, e.MarginBounds.Height - 300, Sidetext_Format)
+        Sidetext_Format.Dispose()
+        Sidetext_Font.Dispose()
+        Überschrift_Font.Dispose()
+        Untertitel_Font.Dispose()
     End Sub
 
     Private Sub btn_stimme_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_stimme_1.Click
