@@ -173,41 +173,44 @@ Public Class NotenControl2
     ''' </summary>
     Public Sub Load_Melodiediktat(Dateiname As String)
         Dim StrFile As IO.StreamReader = IO.File.OpenText(Dateiname) 'Datei wird geöffnet
-        Dim strLine As String
-        Dim strParts() As String
+        Try
+            Dim strLine As String
+            Dim strParts() As String
 
-        Dim Oktav, Ton_Nr, Vorzeichen, Note, Stelle, TaktNr As Integer
-        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
-        Set_Tonart(Val(strLine))
-        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
-        Tongeschlecht_i = Val(strLine)
-        strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
-        Takt = strLine
-
-        ' The body runs before EndOfStream is checked, so at least one note line must follow the
-        ' three header lines.
-        Do
+            Dim Oktav, Ton_Nr, Vorzeichen, Note, Stelle, TaktNr As Integer
             strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
-            strParts = strLine.Split(",")
-            Oktav = Val(strParts(0))
-            Ton_Nr = Val(strParts(1))
-            Vorzeichen = Val(strParts(2))
-            Note = Val(strParts(3))
-            Stelle = Val(strParts(4))
+            Set_Tonart(Val(strLine))
+            strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+            Tongeschlecht_i = Val(strLine)
+            strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+            Takt = strLine
 
-            ' The fifth field selects the bar (0 to 4). The counter is raised before writing, so
-            ' the first note of a bar lands at index 1, and up to 100 notes fit per bar. Nothing
-            ' here clears mel_TPos_E, so a further file adds its notes after those already loaded.
-            mel_TPos_E(Stelle) += 1
-            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Dauer = Note
-            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Farbe = Brushes.DarkBlue
-            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Oktave = Oktav
-            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Tonhöhe = Ton_Nr
-            mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Vorzeichen = Vorzeichen
+            ' The body runs before EndOfStream is checked, so at least one note line must follow the
+            ' three header lines.
+            Do
+                strLine = Trim(StrFile.ReadLine())  'aktuelle Zeile in Variable einlesen
+                strParts = strLine.Split(",")
+                Oktav = Val(strParts(0))
+                Ton_Nr = Val(strParts(1))
+                Vorzeichen = Val(strParts(2))
+                Note = Val(strParts(3))
+                Stelle = Val(strParts(4))
 
-        Loop Until StrFile.EndOfStream = True
+                ' The fifth field selects the bar (0 to 4). The counter is raised before writing, so
+                ' the first note of a bar lands at index 1, and up to 100 notes fit per bar. Nothing
+                ' here clears mel_TPos_E, so a further file adds its notes after those already loaded.
+                mel_TPos_E(Stelle) += 1
+                mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Dauer = Note
+                mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Farbe = Brushes.DarkBlue
+                mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Oktave = Oktav
+                mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Tonhöhe = Ton_Nr
+                mel_TaktNoten_E(Stelle, mel_TPos_E(Stelle)).Vorzeichen = Vorzeichen
 
-        StrFile.Close()
+            Loop Until StrFile.EndOfStream = True
+
+        Finally
+            StrFile.Close()
+        End Try
     End Sub
     Private Sub Delete_Note()
         Dim Loop1 As Integer
@@ -888,5 +891,10 @@ Public Class NotenControl2
         StrForm.FormatFlags = StringFormatFlags.DirectionVertical   'Text wird vertikal ausgerichtet
         grf.DrawString(Get_Print_SideText()(0) & "Melodiediktat", PerkussionsFont, SolidBrush, e.PageSettings.PrintableArea.Left + 10, e.MarginBounds.Height - 300, StrForm)
         grf.DrawString(Get_Print_SideText()(1), PerkussionsFont, SolidBrush, e.PageSettings.PrintableArea.Left, e.MarginBounds.Height - 300, StrForm)
+
+        PerkussionsFont.Dispose()
+        Ueberschrift_font.Dispose()
+        Unterschrift_font.Dispose()
+        StrForm.Dispose()
     End Sub
 End Class
