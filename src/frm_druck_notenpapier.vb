@@ -45,6 +45,10 @@ Public Class frm_druck_notenpapier
             Next
         Next
 
+        LinienStift.Dispose()
+        Tag.Dispose()
+        Textfont.Dispose()
+        Schrift.Dispose()
     End Sub
 
     Public Sub Werte_Übernehmen()
@@ -55,6 +59,7 @@ Public Class frm_druck_notenpapier
         Notenpapier.Anzahl_Systeme = Val(txt_anzahl_systeme.Text)
         Notenpapier.Dicke_Linien = Val(txt_liniendicke.Text)
         Notenpapier.Systemabstand = Val(txt_systemabstand.Text)
+        If Notenpapier.Farbe_Linien IsNot Nothing Then Notenpapier.Farbe_Linien.Dispose()
         Notenpapier.Farbe_Linien = New SolidBrush(Label7.BackColor)
     End Sub
 
