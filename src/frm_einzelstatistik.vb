@@ -47,8 +47,8 @@ Public Class frm_einzelstatistik
         Me.Location = New System.Drawing.Point(frm_main.Location.X + (frm_main.Width - Me.Width) \ 2, frm_main.Location.Y + (frm_main.Height - Me.Height) \ 2)
         'Hauptinformation eintragen
         Me.lbl_aufgabentyp.Text = Get_Aufgabenname(Aufgabentyp)
-        ' This replaces the translated title set above, so it must stay after it.
-        Me.Text = "Ergebnis " & Get_Aufgabenname(Aufgabentyp)
+        ' This adds the task name to the translated title set above, so it must stay after it.
+        Me.Text = Übersetzen(143) & " " & Get_Aufgabenname(Aufgabentyp)
         Me.lbl_benutzer.Text = frm_main.Benutzername
         Me.lbl_punkte_erreicht.Text = Erreichte_Punkte.ToString
         Me.lbl_punkte_maximal.Text = Gesamtpunkte.ToString
