@@ -30,7 +30,7 @@ Public Class frm_melodie
         Label4.Text = Übersetzen(45)
         Label6.Text = Übersetzen(47)
         Label9.Text = Übersetzen(48)
-        GroupBox2.Text = Übersetzen(49)
+        GroupBox3.Text = Übersetzen(49)
         Label12.Text = Übersetzen(50)
         chk_vorzählen.Text = Übersetzen(51)
         Label5.Text = Übersetzen(46)
