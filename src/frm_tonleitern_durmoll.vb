@@ -114,7 +114,7 @@ Public Class frm_tonleitern_durmoll
 
 
         If Get_Setting(12, "durmoll") = "fehler" Then
-            cbo_leicht.Checked = True
+            cbo_dur.Checked = True
         Else
             If Get_Setting(12, "durmoll") = "0" Then
                 ' Any stored value other than "0" selects Moll, which also enables lst_moll
