@@ -4,6 +4,7 @@ Public Class frm_tonsatzeditor
 
     Public Sub Tonsatzeditor_Zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
     End Sub
 
