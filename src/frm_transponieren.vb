@@ -23,10 +23,12 @@ Public Class frm_transponieren
                 Ausgangston = randomTonleiter.Next(-7, 5)
             End If
         End If
-        ' Redraws the target until it differs from the source.
+        ' Redraws the target until it differs from the source. With a fixed target, the source is
+        ' redrawn instead.
         Do
             If RadioButton4.Checked = True Then
                 Zielton = 0
+                If Ausgangston = Zielton Then Ausgangston = If(CheckBox1.Checked = True, randomTonleiter.Next(-2, 3), randomTonleiter.Next(-7, 5))
             Else
                 If CheckBox1.Checked = True Then
                     Zielton = randomTonleiter.Next(-2, 3)
