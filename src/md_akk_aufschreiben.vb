@@ -22,8 +22,15 @@ Module md_akk_aufschreiben
     Public Sub akk_aufschreiben_deaktivieren()
         'Controls entfernen
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
 
+        For i = frm_main.pnl_akk_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
+            Dim ctl As Control = frm_main.pnl_akk_aufschreiben_eingabe.Controls(i)
+            Dim schrift As Font = ctl.Font
+            ctl.Dispose()
+            If schrift IsNot frm_main.pnl_akk_aufschreiben_eingabe.Font Then schrift.Dispose()
+        Next
         frm_main.pnl_akk_aufschreiben_eingabe.Controls.Clear()
         lbl_akkorde = Nothing
     End Sub
