@@ -323,12 +323,19 @@ Module md_funktionen_aufschreiben
     ''' </summary>
     Public Sub fkt_aufschreiben_zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
         frm_main.pnl_fkt_aufschreiben_header.Visible = False
         ' Only X is moved, to 1200. Y is kept so fkt_aufschreiben_vorbereiten can put the panels
         ' back at X 0.
         frm_main.pnl_fkt_aufschreiben_header.Location = New Point(1200, frm_main.pnl_ts_header.Location.Y)
         frm_main.pnl_fkt_aufschreiben_eingabe.Visible = False
+        For k As Integer = frm_main.pnl_fkt_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
+            Dim AltesControl As Control = frm_main.pnl_fkt_aufschreiben_eingabe.Controls(k)
+            Dim AlteSchrift As Font = AltesControl.Font
+            AltesControl.Dispose()
+            If AlteSchrift IsNot frm_main.pnl_fkt_aufschreiben_eingabe.Font Then AlteSchrift.Dispose()
+        Next
         frm_main.pnl_fkt_aufschreiben_eingabe.Controls.Clear()
         frm_main.pnl_fkt_aufschreiben_eingabe.Location = New Point(1200, frm_main.pnl_fkt_aufschreiben_eingabe.Location.Y)
     End Sub
