@@ -5,6 +5,7 @@ Module md_h1
     Private Abspieler As Microsoft.DirectX.AudioVideoPlayback.Audio
     Private Abspieler_Exists As Boolean = False
     Public Sub Sounddatei_Abspielen(ByVal Pfad As String)
+        Sounddatei_Anhalten()
         Abspieler = New Microsoft.DirectX.AudioVideoPlayback.Audio(Pfad, True)
         Abspieler_Exists = True
     End Sub
