@@ -29,9 +29,13 @@ Module md_int_aufschreiben
     Public Sub Int_Aufschreiben_Zurücksetzen()
 
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
         lbl_aufgaben = Nothing
 
+        For j As Integer = frm_main.pnl_int_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
+            frm_main.pnl_int_aufschreiben_eingabe.Controls(j).Dispose()
+        Next
         Call frm_main.pnl_int_aufschreiben_eingabe.Controls.Clear()
 
     End Sub
