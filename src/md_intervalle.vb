@@ -43,6 +43,12 @@ Module md_intervalle
 			End If
 		End If
 
+		' Tones of an interval that is still being played are switched off.
+		If Timer2.Enabled And Aktuelle_Vorspielung <> 0 Then
+			MidiPlayer.Play(New NoteOff(0, 0, Intervalle(Aktuelles_Intervall).MIDI_Erster_Ton, Lautstärke))
+			MidiPlayer.Play(New NoteOff(0, 0, Intervalle(Aktuelles_Intervall).MIDI_Zweiter_Ton, Lautstärke))
+		End If
+
 		Timer1.Stop()
 		Timer2.Stop()
 		Timer1.Enabled = False
@@ -172,6 +178,9 @@ Module md_intervalle
 
 		Anzahl_Aufgaben = frm_main.var_Intervalle.Anzahl
 		' Löschen eventuell vorhandener Grafikobjekte
+		For i = frm_main.pnl_int_eingabe.Controls.Count - 1 To 0 Step -1
+			frm_main.pnl_int_eingabe.Controls(i).Dispose()
+		Next
 		frm_main.pnl_int_eingabe.Controls.Clear()
 		frm_main.grd_int_anzeige.Rows.Clear()
 
