@@ -55,6 +55,7 @@ Module md_main
 
         ' The comparison ignores case, so a differently cased request still counts as found.
         ExistingFont = (StrComp(FontName, TestFont.Name, CompareMethod.Text) = 0)
+        TestFont.Dispose()
         output = ExistingFont
         Return output
     End Function
