@@ -17,6 +17,7 @@ Module md_melodie
         ' After this Notencontrol1 is Nothing. Get_Anfangston_Melodie and Melodie_Überprüfen
         ' dereference it and need a new control first.
         frm_main.Controls.Remove(Notencontrol1)
+        If Notencontrol1 IsNot Nothing Then Notencontrol1.Dispose()
         Notencontrol1 = Nothing
     End Sub
     Public Sub mel_Vorbereiten()
@@ -322,7 +323,7 @@ Module md_melodie
                         ZD(i, Tpos(i, indextpos), indextpos) = Dauer_Genau(bl_noten(i, j, indextpos).Dauer)
                         l = Tpos(i, indextpos)
                         temp_string(i, Tpos(i, indextpos), indextpos) = j.ToString & ","
-                        If bl_noten(i, j, indextpos).Haltebogen = True Then
+                        If bl_noten(i, j, indextpos).Haltebogen = True And j < bl_tpos(i, indextpos) Then
                             ' The tie flag is cleared on the merged entry, because it now stands
                             ' for the whole chain. The loop stops at the first untied note or at
                             ' the last note of the slot.
