@@ -84,6 +84,7 @@ Module md_statistik
 
     Public Sub statistik_deaktivieren()
         frm_main.TabPage1.Controls.Remove(pnl_statistik)
+        If pnl_statistik IsNot Nothing Then pnl_statistik.Dispose()
         pnl_statistik = Nothing
         frm_main.tab_statistiken.Visible = False
         ' Hidden and moved out of view. statistik_aktivieren brings it back to (12, 38).
