@@ -10,6 +10,14 @@ Module md_transponieren
     ''' </summary>
     Public Sub Transponieren_Zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        ' The panel is shared by the note-sheet exercises and holds this one's controls only while
+        ' its sheet exists. The combo box is kept for the next preparation.
+        If TonsatzControl IsNot Nothing Then
+            TonsatzControl.Dispose()
+            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
+                If frm_main.pnl_noten_eingabe.Controls(i) IsNot cbo_vorzeichen Then frm_main.pnl_noten_eingabe.Controls(i).Dispose()
+            Next
+        End If
         TonsatzControl = Nothing
         frm_main.pnl_noten_eingabe.Controls.Clear()
     End Sub
