@@ -81,6 +81,14 @@ Module md_transponierende_instrumente
     End Sub
     Public Sub Transponierende_Instrumente_Zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        ' The panel is shared by the note-sheet exercises and holds this one's controls only while
+        ' its sheet exists.
+        If TonsatzControl IsNot Nothing Then
+            TonsatzControl.Dispose()
+            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
+                If frm_main.pnl_noten_eingabe.Controls(i) IsNot cbo_vorzeichen Then frm_main.pnl_noten_eingabe.Controls(i).Dispose()
+            Next
+        End If
         TonsatzControl = Nothing
         ' This also drops the grade labels and the combo box from the panel. The combo itself is
         ' kept and added again by the next preparation.
