@@ -24,9 +24,13 @@ Module md_akk_ablesen
 
     Public Sub Akk_Ablesen_Deaktivieren()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
 
         ' Clearing the panel also removes the error labels added while checking.
+        For i As Integer = frm_main.pnl_akk_ablesen_eingabe.Controls.Count - 1 To 0 Step -1
+            frm_main.pnl_akk_ablesen_eingabe.Controls(i).Dispose()
+        Next
         frm_main.pnl_akk_ablesen_eingabe.Controls.Clear()
         txt_akkorde = Nothing
     End Sub

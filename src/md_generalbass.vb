@@ -17,6 +17,7 @@ Module md_generalbass
 
     Public Sub Generalbass_Zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
     End Sub
 

@@ -19,7 +19,11 @@ Module md_kadenzen
     Private lbl_aufgaben() As Label
     Public Sub Kadenzen_Deaktivieren()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
+        For i As Integer = frm_main.pnl_kad_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
+            frm_main.pnl_kad_aufschreiben_eingabe.Controls(i).Dispose()
+        Next
         frm_main.pnl_kad_aufschreiben_eingabe.Controls.Clear()
         lbl_aufgaben = Nothing
     End Sub

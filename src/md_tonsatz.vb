@@ -1515,6 +1515,7 @@ loesen_akkord2:
     ''' </summary>
     Public Sub ts_zurücksetzen()
         frm_main.Controls.Remove(TonsatzControl)
+        If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
     End Sub
 
