@@ -65,6 +65,9 @@ Module md_akkorde
         Spielmodus = frm_main.var_Akkorde.Spielmodus
 
         Anzahl = frm_main.var_Akkorde.Anzahl
+        For i = frm_main.pnl_akk_eingabe.Controls.Count - 1 To 0 Step -1
+            frm_main.pnl_akk_eingabe.Controls(i).Dispose()
+        Next
         frm_main.pnl_akk_eingabe.Controls.Clear()
         frm_main.grd_akk_anzeige.Rows.Clear()
 
@@ -237,6 +240,12 @@ Module md_akkorde
         End If
 
         frm_main.mnu_main.Enabled = True
+        ' Notes of a chord that is still being played are switched off.
+        If Timer2.Enabled = True Then
+            For i = 0 To Akkorde(Aktuelles_Akkorde).MIDI_Noten.Length - 1
+                Toub.Sound.Midi.MidiPlayer.Play(New Toub.Sound.Midi.NoteOff(0, 0, Akkorde(Aktuelles_Akkorde).MIDI_Noten(i), Lautstärke))
+            Next
+        End If
         Timer1.Stop()
         Timer2.Stop()
         Timer1.Enabled = False

@@ -41,6 +41,9 @@ Module md_funktionen
     Public Sub fkt_Vorbereiten()
         Anordnung = frm_main.var_Funktionen.Anordnung
 
+        For k As Integer = frm_main.pnl_fkt_eingabe.Controls.Count - 1 To 0 Step -1
+            frm_main.pnl_fkt_eingabe.Controls(k).Dispose()
+        Next
         frm_main.pnl_fkt_eingabe.Controls.Clear()
 
         '1. Variablen aufbauen
@@ -392,6 +395,8 @@ Neu_Wählen:
         End If
 
         frm_main.mnu_main.Enabled = True
+        ' Notes of a function that is still sounding are switched off.
+        If tmr_note_aus.Enabled = True Then tmr_note_aus_Tick(Nothing, Nothing)
         tmr_sekunden.Stop()
         tmr_note_aus.Stop()
         tmr_sekunden.Enabled = False
