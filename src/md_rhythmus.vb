@@ -29,6 +29,7 @@ Module md_rhythmus
     End Sub
     Public Sub Rhythmus_zurücksetzen()
         frm_main.Controls.Remove(Notencontrol1)
+        If Notencontrol1 IsNot Nothing Then Notencontrol1.Dispose()
         Notencontrol1 = Nothing
     End Sub
 
@@ -254,7 +255,7 @@ Module md_rhythmus
                         ZD(M, temptpos(M, S), S) = Dauer_Genau(bl_noten(M, N, S).Dauer)
                         Kontrolldauer = temptpos(M, S)
                         Ergebnis(M, temptpos(M, S), S) = N.ToString & ","
-                        If bl_noten(M, N, S).Haltebogen Then 'Wenn Haltebogen dann weitersuchen, bis die erste Note ohne Haltebogen gefunden wird
+                        If bl_noten(M, N, S).Haltebogen And N < bl_tpos(M, S) Then 'Wenn Haltebogen dann weitersuchen, bis die erste Note ohne Haltebogen gefunden wird
                             Do
                                 Tempnoten(M, temptpos(M, S), S).Haltebogen = False
                                 N += 1
