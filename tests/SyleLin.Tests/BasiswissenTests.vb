@@ -217,6 +217,20 @@ Public Class BasiswissenTests
         Next
         Assert.Equal((n - 1) & "/" & n, Überprüfen(Ts))
         Assert.Equal(CSng(Math.Round(100 / n * (n - 1), 1)), Gespeichert(17))
+        ' Zufällige Ausgangs- und feste Zieltonart (C-Dur): eine gezogene 0 wird neu gezogen. Mit
+        ' Vorzeichen von Hand steht das Auswahlfeld auf dem Blatt; jeder Start setzt alle Übungen
+        ' des Blatts zurück, und das Feld bleibt für die neue Aufgabe nutzbar.
+        For Runde = 1 To 20
+            Starten(Of frm_transponieren)(Sub(f)
+                                              f.RadioButton2.Checked = True
+                                              f.RadioButton4.Checked = True
+                                              f.CheckBox1.Checked = True
+                                              f.chk_vorzeichen.Checked = True
+                                          End Sub)
+            Assert.NotEqual(0, Haupt.var_Transponieren.Ausgangstonart)
+            Assert.Equal(0, Haupt.var_Transponieren.Zieltonart)
+        Next
+        Assert.False(Feld(Of ComboBox)(GetType(md_transponieren), "_cbo_vorzeichen").IsDisposed)
     End Sub
 
     <Fact>
