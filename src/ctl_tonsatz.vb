@@ -2510,6 +2510,10 @@ Public Class ctl_tonsatz
         SeiteHandle.DrawString(md_main.Get_Print_SideText(0) & md_language.Übersetzen(428), SeitenTextFont, SeitenTextBrush, e.PageSettings.PrintableArea.Left + 10, CSng(e.MarginBounds.Height - 300), sf)
         SeiteHandle.DrawString(md_main.Get_Print_SideText(1), SeitenTextFont, SeitenTextBrush, e.PageSettings.PrintableArea.Left, CSng(e.MarginBounds.Height - 300), sf)
 
+        SeitenTextFont.Dispose()
+        sf.Dispose()
+        Fn_Titel.Dispose()
+        Fn_Tonart.Dispose()
     End Sub
 
     Private Sub ToolStripButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -2845,6 +2849,11 @@ Public Class ctl_tonsatz
 
         End If
 
+        SeitenTextFont.Dispose()
+        sf.Dispose()
+        sf_Zentriert.Dispose()
+        Fn_Titel.Dispose()
+        Fn_Tonart.Dispose()
     End Sub
 
     Private Sub btn_stimme_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_stimme_5.Click
