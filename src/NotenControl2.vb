@@ -594,6 +594,8 @@ Public Class NotenControl2
             TaktNoten(TaktNr, TPos(TaktNr)).Oktave = OktavNr
             TaktNoten(TaktNr, TPos(TaktNr)).Tonhöhe = Tonnummer
             TaktNoten(TaktNr, TPos(TaktNr)).Vorzeichen = Vorzeichen
+            TaktNoten(TaktNr, TPos(TaktNr)).Haltebogen = False
+            TaktNoten(TaktNr, TPos(TaktNr)).Triole = False
         Else
             TPos(TaktNr) += 1
             ' Copying runs from the end downward so each note is moved before its slot is
