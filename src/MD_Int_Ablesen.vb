@@ -30,9 +30,7 @@ Module md_int_ablesen
         frm_main.Controls.Remove(TonsatzControl)
         If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
-        Do While frm_main.pnl_int_ablesen_eingabe.Controls.Count > 0
-            frm_main.pnl_int_ablesen_eingabe.Controls(0).Dispose()
-        Loop
+        Controls_Freigeben(frm_main.pnl_int_ablesen_eingabe)
         frm_main.pnl_int_ablesen_eingabe.Controls.Clear()
         cbo_intervall = Nothing
         cbo_intervall2 = Nothing

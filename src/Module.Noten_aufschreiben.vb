@@ -22,9 +22,7 @@ Module md_noten_aufschreiben
         ' its sheet exists.
         If TonsatzControl IsNot Nothing Then
             TonsatzControl.Dispose()
-            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
-                frm_main.pnl_noten_eingabe.Controls(i).Dispose()
-            Next
+            Controls_Freigeben(frm_main.pnl_noten_eingabe)
         End If
         TonsatzControl = Nothing
         frm_main.pnl_noten_eingabe.Controls.Clear()

@@ -28,9 +28,7 @@ Module md_akk_ablesen
         TonsatzControl = Nothing
 
         ' Clearing the panel also removes the error labels added while checking.
-        For i As Integer = frm_main.pnl_akk_ablesen_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_akk_ablesen_eingabe.Controls(i).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_akk_ablesen_eingabe)
         frm_main.pnl_akk_ablesen_eingabe.Controls.Clear()
         txt_akkorde = Nothing
     End Sub

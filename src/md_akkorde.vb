@@ -65,9 +65,7 @@ Module md_akkorde
         Spielmodus = frm_main.var_Akkorde.Spielmodus
 
         Anzahl = frm_main.var_Akkorde.Anzahl
-        For i = frm_main.pnl_akk_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_akk_eingabe.Controls(i).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_akk_eingabe)
         frm_main.pnl_akk_eingabe.Controls.Clear()
         frm_main.grd_akk_anzeige.Rows.Clear()
 

@@ -41,9 +41,7 @@ Module md_funktionen
     Public Sub fkt_Vorbereiten()
         Anordnung = frm_main.var_Funktionen.Anordnung
 
-        For k As Integer = frm_main.pnl_fkt_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_fkt_eingabe.Controls(k).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_fkt_eingabe)
         frm_main.pnl_fkt_eingabe.Controls.Clear()
 
         '1. Variablen aufbauen

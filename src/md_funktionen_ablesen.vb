@@ -45,9 +45,7 @@ Module md_funktionen_ablesen
         frm_main.Controls.Remove(TonsatzControl)
         If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
-        For i As Integer = frm_main.pnl_fkt_ablesen_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_fkt_ablesen_eingabe.Controls(i).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_fkt_ablesen_eingabe)
         frm_main.pnl_fkt_ablesen_eingabe.Controls.Clear()
         ReDim cbo_funktion(0)
         ReDim cbo_bass(0)

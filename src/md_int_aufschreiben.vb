@@ -33,9 +33,7 @@ Module md_int_aufschreiben
         TonsatzControl = Nothing
         lbl_aufgaben = Nothing
 
-        For j As Integer = frm_main.pnl_int_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_int_aufschreiben_eingabe.Controls(j).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_int_aufschreiben_eingabe)
         Call frm_main.pnl_int_aufschreiben_eingabe.Controls.Clear()
 
     End Sub

@@ -178,9 +178,7 @@ Module md_intervalle
 
 		Anzahl_Aufgaben = frm_main.var_Intervalle.Anzahl
 		' Löschen eventuell vorhandener Grafikobjekte
-		For i = frm_main.pnl_int_eingabe.Controls.Count - 1 To 0 Step -1
-			frm_main.pnl_int_eingabe.Controls(i).Dispose()
-		Next
+		Controls_Freigeben(frm_main.pnl_int_eingabe)
 		frm_main.pnl_int_eingabe.Controls.Clear()
 		frm_main.grd_int_anzeige.Rows.Clear()
 

@@ -21,9 +21,7 @@ Module md_kadenzen
         frm_main.Controls.Remove(TonsatzControl)
         If TonsatzControl IsNot Nothing Then TonsatzControl.Dispose()
         TonsatzControl = Nothing
-        For i As Integer = frm_main.pnl_kad_aufschreiben_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_kad_aufschreiben_eingabe.Controls(i).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_kad_aufschreiben_eingabe)
         frm_main.pnl_kad_aufschreiben_eingabe.Controls.Clear()
         lbl_aufgaben = Nothing
     End Sub

@@ -60,6 +60,14 @@ Module md_main
         Return output
     End Function
     ''' <summary>
+    ''' Disposes every control on Panel except Behalten. The caller still clears the panel.
+    ''' </summary>
+    Sub Controls_Freigeben(ByVal Panel As Control, Optional ByVal Behalten As Control = Nothing)
+        For i As Integer = Panel.Controls.Count - 1 To 0 Step -1
+            If Panel.Controls(i) IsNot Behalten Then Panel.Controls(i).Dispose()
+        Next
+    End Sub
+    ''' <summary>
     ''' Every exercise panel is moved to X = 1200 and hidden, keeping its own Y so it returns to the
     ''' same vertical slot. Each group also calls its own reset routine.
     ''' </summary>

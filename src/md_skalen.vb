@@ -19,9 +19,7 @@ Module md_skalen
         frm_main.Controls.Remove(NotenCtl)
         If NotenCtl IsNot Nothing Then NotenCtl.Dispose()
         NotenCtl = Nothing
-        For i As Integer = frm_main.pnl_skalen_eingabe.Controls.Count - 1 To 0 Step -1
-            frm_main.pnl_skalen_eingabe.Controls(i).Dispose()
-        Next
+        Controls_Freigeben(frm_main.pnl_skalen_eingabe)
         frm_main.pnl_skalen_eingabe.Controls.Clear()
     End Sub
     ''' <summary>

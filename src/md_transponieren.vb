@@ -14,9 +14,7 @@ Module md_transponieren
         ' its sheet exists. The combo box is kept for the next preparation.
         If TonsatzControl IsNot Nothing Then
             TonsatzControl.Dispose()
-            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
-                If frm_main.pnl_noten_eingabe.Controls(i) IsNot cbo_vorzeichen Then frm_main.pnl_noten_eingabe.Controls(i).Dispose()
-            Next
+            Controls_Freigeben(frm_main.pnl_noten_eingabe, cbo_vorzeichen)
         End If
         TonsatzControl = Nothing
         frm_main.pnl_noten_eingabe.Controls.Clear()

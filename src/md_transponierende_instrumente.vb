@@ -85,9 +85,7 @@ Module md_transponierende_instrumente
         ' its sheet exists.
         If TonsatzControl IsNot Nothing Then
             TonsatzControl.Dispose()
-            For i As Integer = frm_main.pnl_noten_eingabe.Controls.Count - 1 To 0 Step -1
-                If frm_main.pnl_noten_eingabe.Controls(i) IsNot cbo_vorzeichen Then frm_main.pnl_noten_eingabe.Controls(i).Dispose()
-            Next
+            Controls_Freigeben(frm_main.pnl_noten_eingabe, cbo_vorzeichen)
         End If
         TonsatzControl = Nothing
         ' This also drops the grade labels and the combo box from the panel. The combo itself is
