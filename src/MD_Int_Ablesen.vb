@@ -73,9 +73,6 @@ Module md_int_ablesen
                 IntB = Zufallsgenerator.Next(IntA, 13)
                 Ton1.TonNr = (IntA - 1) Mod 7 + 1
                 Ton2.TonNr = (IntB - 1) Mod 7 + 1
-                ' TonNr runs from 1 to 7, so TonNr is never 0.
-                If Ton1.TonNr = 0 Then Ton1.TonNr = 1
-                If Ton2.TonNr = 0 Then Ton2.TonNr = 1
                 Ton1.Oktave = (IntA - 1) \ 7
                 Ton2.Oktave = (IntB - 1) \ 7
                 ' Next(3) gives 0, 1 or 2, drawn independently for each note.
