@@ -1470,6 +1470,8 @@ Public Class ctl_tonsatz
             Exit Sub
         End If
 
+        If Tonsatz_Aufgabentyp = 21 And TaktNr = 3 Then Exit Sub
+
         If Tonsatz_Aufgabentyp = -1 AndAlso (TaktNr = 3 Or StimmNr <> 4) Then
             Exit Sub
         End If
@@ -1881,8 +1883,8 @@ Public Class ctl_tonsatz
 
         For a = 1 To Anzahl_Noten
 
-            ts_fehlerliste(Anzahl_Noten).Fehler = False
-            ts_fehlerliste(Anzahl_Noten).Beschreibung = New Collection
+            ts_fehlerliste(a).Fehler = False
+            ts_fehlerliste(a).Beschreibung = New Collection
 
             Datenzeile = Trim(DateiInhalt.ReadLine)
             Stellen = Datenzeile.Split(",")
@@ -1966,8 +1968,8 @@ Public Class ctl_tonsatz
 
         For a As Integer = 1 To Anzahl_Noten
 
-            ts_fehlerliste(Anzahl_Noten).Fehler = False
-            ts_fehlerliste(Anzahl_Noten).Beschreibung = New Collection
+            ts_fehlerliste(a).Fehler = False
+            ts_fehlerliste(a).Beschreibung = New Collection
         Next a
 
         ' Funktionen becomes the caller's array itself, shared rather than copied; it needs
@@ -2115,8 +2117,8 @@ Public Class ctl_tonsatz
 
         For a As Integer = 1 To Anzahl_Noten
 
-            ts_fehlerliste(Anzahl_Noten).Fehler = False
-            ts_fehlerliste(Anzahl_Noten).Beschreibung = New Collection
+            ts_fehlerliste(a).Fehler = False
+            ts_fehlerliste(a).Beschreibung = New Collection
         Next a
 
         ' Funktionen becomes the caller's array itself, shared rather than copied; it needs
@@ -2533,7 +2535,7 @@ Public Class ctl_tonsatz
             For Stelle As Integer = 1 To Anzahl_Noten
                 For Nr As Integer = 1 To 2
                     If Stimme = 3 And Nr = 1 Then
-                        Me.TaktNoten(Stimme, Stelle, Nr).Dauer = Notendauer(Nr, Stelle)
+                        Me.TaktNoten(Stimme, Stelle, Nr).Dauer = Notendauer(0, Stelle)
                         If Me.TaktNoten(Stimme, Stelle, Nr).Dauer = 0 Then Me.TaktNoten(Stimme, Stelle, Nr).Belegt = False
 
                     ElseIf Stimme = 1 Then

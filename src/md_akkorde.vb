@@ -13,7 +13,7 @@ Module md_akkorde
     Private Anzahl As Integer
     Private Aktuelles_Akkorde As Integer
     Private Verbleibende_Zeit As Integer
-    Private Zufall As New System.Random(Today.DayOfYear + Today.Millisecond)
+    Private Zufall As New System.Random(Today.DayOfYear + Now.Millisecond)
     Private Spielmodus As Integer
     Private Akt_Modus As Integer
 

@@ -416,6 +416,9 @@ Module md_tonsatz
         akkord1.Töne(1) = TonNr_SST(1, 1)
         akkord1.Töne(2) = TonNr_SST(2, 1)
         akkord1.Töne(3) = TonNr_SST(3, 1)
+        For f1 = 0 To 3
+            akkord1.Töne(f1).Belegt = True
+        Next
 
         akkord2 = akkord1
 
@@ -788,8 +791,8 @@ loesen_akkord2:
 
         Dim Möglichkeiten_akkord2() As md_harmonie.Ton_Info
 
-        ' Ist_Moll is always passed here. The callers pass False for bracketed chords, so their
-        ' Funktionstöne are built differently from this required-tone list.
+        ' Ist_Moll is always passed here. Funktions_Töne builds a bracketed chord as major anyway,
+        ' as the callers do.
         Möglichkeiten_akkord2 = md_harmonie.Funktions_Töne(Akkord2.Funktion.Funktion, Zusätze_Zusammenfügen(Akkord2.Funktion.Zusatz), Tonart2, Ist_Moll)
 
         Dim Original_Möglichkeiten_akkord2() As md_harmonie.Ton_Info = Möglichkeiten_akkord2.Clone

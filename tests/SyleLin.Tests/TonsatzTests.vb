@@ -51,6 +51,20 @@ Public Class TonsatzTests
 
         ' Abspielen baut die Sequenz und gibt sie dem (stummen) MidiPlayer.
         Umgebung.Aufrufen(Ts, "ToolStripButton1_Click", Ts, EventArgs.Empty)
+
+        ' T (Sopran g') -> D (Sopran d'): auch zwischen Akkord 1 und 2 ohne Parallelen; der Bass
+        ' nimmt die erste Länge von "1/2/2/2", die Oberstimmen die ihre.
+        Dim Datei = Path.Combine(md_xml.Pfad_Benutzer, "td.mslts")
+        File.WriteAllLines(Datei, {"44", "0", "0", "2", "2", "<noten>", "0,5,0,1/2/2/2,1,4", "0,2,0,2,2,4", "<ende_noten>", ",T,", ",D,"})
+        Haupt.var_Tonsatz.Datei = Datei
+        md_main.Restore_Panel_Locations()
+        md_tonsatz.ts_laden()
+        Ts = Tonsatz()
+        Umgebung.Aufrufen(Ts, "ToolStripMenuItem2_Click", Ts, EventArgs.Empty)
+        Assert.Equal({1, 2, 2}, {Ts.TaktNoten(3, 1, 1).Dauer, Ts.TaktNoten(1, 1, 1).Dauer, Ts.TaktNoten(1, 1, 2).Dauer})
+        Prüfen(Ts)
+        Assert.DoesNotContain(Übersetzen(468), Meldungen(Ts, 1))
+        Assert.DoesNotContain(Übersetzen(469), Meldungen(Ts, 1))
         Haupt.Hide()
     End Sub
 
@@ -135,6 +149,11 @@ Public Class TonsatzTests
             Assert.Equal(W.Skip(1).ToArray(), Note(Gb.TaktNoten(3, W(0), 1)))
             Assert.Equal(If(Teile.Length = 2, Teile(1), " "), String.Join(",", Gb.Funktionen(W(0)).Zusatz))
         Next
+
+        ' Ein Klick in die Basszeile ändert den gegebenen Bass nicht.
+        Dim Bass = Note(Gb.TaktNoten(3, 1, 1))
+        Umgebung.Aufrufen(Gb, "Add_Note", 3, 1, 2, -1, 0, 1)
+        Assert.Equal(Bass, Note(Gb.TaktNoten(3, 1, 1)))
         Haupt.Hide()
     End Sub
 
