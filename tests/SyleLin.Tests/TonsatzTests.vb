@@ -7,7 +7,7 @@ Imports System.IO
 Public Class TonsatzTests
     <Fact>
     Public Sub Tonsatz_lösen_besteht_die_eigene_Prüfung_und_Oktavparallelen_werden_gemeldet()
-        Umgebung.Vorbereiten("tina")
+        Dim Ordner = Umgebung.Vorbereiten("tina")
         Dim Haupt = Umgebung.Hauptfenster
         Haupt.Show()
         ' Menü -> frm_tonsatz, Schwierigkeit "2" -> ts_laden mit 2_3_
@@ -54,7 +54,7 @@ Public Class TonsatzTests
 
         ' T (Sopran g') -> D (Sopran d'): auch zwischen Akkord 1 und 2 ohne Parallelen; der Bass
         ' nimmt die erste Länge von "1/2/2/2", die Oberstimmen die ihre.
-        Dim Datei = Path.Combine(md_xml.Pfad_Benutzer, "td.mslts")
+        Dim Datei = Ordner & "td.mslts"
         File.WriteAllLines(Datei, {"44", "0", "0", "2", "2", "<noten>", "0,5,0,1/2/2/2,1,4", "0,2,0,2,2,4", "<ende_noten>", ",T,", ",D,"})
         Haupt.var_Tonsatz.Datei = Datei
         md_main.Restore_Panel_Locations()
